@@ -233,6 +233,35 @@ namespace sydevel
             }
             return pd;
         }
+        public string yans(string fwq, string urld)
+        {
+            string pd;
+            try
+            {
+                huoxinxi();
+                string url = fwq + "/bp5/" + urld + ".php?xinxi=" + jiqima + mail;
+                WebRequest Request = WebRequest.Create(Strings.Trim(url));
+                WebResponse Response = Request.GetResponse();
+                StreamReader ResponseStream = new StreamReader(Response.GetResponseStream(), System.Text.Encoding.Default);
+                string Content = ResponseStream.ReadToEnd();
+                ResponseStream.Close();
+                string xinye = this.getimg(Content).Replace(Environment.NewLine, "");
+                string[] ssss = xinye.Split('#');
+                if (Strings.Trim(xuliehao) == ssss[1])
+                {
+                    pd = ssss[0];
+                }
+                else
+                {
+                    pd = "false";
+                }
+            }
+            catch (Exception)
+            {
+                pd = "false";
+            }
+            return pd;
+        }
         public string getimg(string str)
         {
             int kst;

@@ -35,9 +35,9 @@ Public Class daowen
         sr.Close()
         Dim daowena1() As String
         Dim daowenc As String
-        ' filen.txt holds the full path of the picked file, and the part after the last backslash
+        ' filen.txt holds the full path of the picked file, and the part after the last "\" or "/"
         ' names the output; "C:\docs\a.txt" gives "a.txt".
-        daowena1 = daowenb.Split("\"c)
+        daowena1 = daowenb.Split("\"c, "/"c)
         daowenc = daowena1(daowena1.Length - 1)
         Dim ned As String = Application.StartupPath & "/figures\Articles/" & daowenc
 

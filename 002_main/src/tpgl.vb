@@ -105,9 +105,9 @@ Public Class tpgl
             For Each path In OpenFileDialog2.FileNames
                 If path <> "" Then
                     Dim file As New System.IO.FileInfo(path)
-                    ' The last backslash-separated part is the file name, e.g. "C:\x\a.jpg" gives
+                    ' The part after the last "\" or "/" is the file name, e.g. "C:\x\a.jpg" gives
                     ' "a.jpg".
-                    Dim filename() As String = path.Split("\"c)
+                    Dim filename() As String = path.Split("\"c, "/"c)
                     Dim lastname As String = filename(filename.Length - 1)
                     ' CopyTo without overwrite throws if that name already exists in the folder.
                     file.CopyTo(Application.StartupPath + "/pict/" + lastname)

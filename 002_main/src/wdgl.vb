@@ -85,8 +85,8 @@ Public Class wdgl
         ' is imported.
         If m_fileName <> "" Then
             Dim listput As String()
-            ' Keep the last "\" segment with its extension: "C:\docs\a.txt" gives "a.txt".
-            listput = m_fileName.Split("\")
+            ' Keep the last "\" or "/" segment with its extension: "C:\docs\a.txt" gives "a.txt".
+            listput = m_fileName.Split("\"c, "/"c)
             Dim putname As String
             putname = listput(listput.Length - 1)
             '-------------创建新文件------------------'
