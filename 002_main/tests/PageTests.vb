@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Text
 
 Public Class LoginTests
     Private Shared ReadOnly Refused As String = "您的信息输入似乎有误，如果是购买12小时内，请选择上海服务器登陆。其他原因请联系管理员"

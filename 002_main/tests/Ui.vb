@@ -33,7 +33,7 @@ Module Ui
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If f.Modal AndAlso answered.Add(f) Then
                                        Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                       seen.Add(If(text Is Nothing, f.GetType().FullName, CStr(text?.GetValue(f))))
+                                       seen.Add(If(text Is Nothing, f.GetType().FullName, CStr(text.GetValue(f))))
                                        If answer = DialogResult.OK AndAlso TypeOf f.AcceptButton Is Button Then
                                            DirectCast(f.AcceptButton, Button).PerformClick()
                                        Else
