@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Text
 
 Public Class MainTests
     <Fact>
@@ -40,8 +39,10 @@ Public Class MainTests
         WithFigures(Sub()
                         Assert.Equal({"更换为上海服务器"}, Dialogs(Sub() box.SelectedItem = "上海"))
                         Assert.Equal(File.ReadAllText(Figures & "url.txt"), File.ReadAllText(Figures & "fuwuqi.txt"))
-                        Assert.Equal("上海", File.ReadAllText(Figures & "fwqw.txt", Encoding.GetEncoding("GB2312")))
                         Assert.Equal("当前服务器：上海", Find(m, "fuwuqiw").Text)
+                        Dim again As New main
+                        again.Show()
+                        Assert.Equal("当前服务器：上海", Find(again, "fuwuqiw").Text)
                     End Sub, "fuwuqi.txt", "http://old", "fwqw.txt", "香港")
     End Sub
 

@@ -53,7 +53,7 @@ Public Class ManageTests
         Dim p As Form = Page(Opened(), "Lzhis")
         Dim article As String = Application.StartupPath & "/figures/Articles/a1.txt"
         Dim text As String = "第一行" & vbCrLf & vbCrLf & vbCrLf & New String("a"c, 100) & vbCrLf & "end"
-        File.WriteAllText(Own & "a1.txt", text)
+        File.WriteAllText(Own & "a1.txt", text, Encoding.GetEncoding("GB2312"))
         Assert.Empty(Import(p, "OpenFileDialog1", Own & "a1.txt"))
         Assert.Equal({"导入完成,请刷新文档列表"}, Dialogs(Sub() WaitFor(Function() Not Application.OpenForms.OfType(Of daowen).Any(), 10)))
         Dim written As String = File.ReadAllText(article, Encoding.GetEncoding("GB2312"))
