@@ -86,9 +86,9 @@ Public Class daowen
             Dim index As Integer = i * maxWidth
             If (index <> 0) Then
 
-                Dim me2 As Integer = (i - 1) * 2
+                Dim me2 As Integer = (i - 1) * Environment.NewLine.Length
                 Try
-                    builder.Insert(index, Environment.NewLine)
+                    builder.Insert(index + me2, Environment.NewLine)
                     ProgressBar1.Value = ProgressBar1.Value + 1
                     Application.DoEvents()
                 Catch ex As Exception

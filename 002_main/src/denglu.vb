@@ -15,9 +15,10 @@ Public Class denglu
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/denglux.jpg")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/denglux.jpg")
     End Sub
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -29,9 +30,10 @@ Public Class denglu
         Label1.Top -= 1
     End Sub
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/quxiaox.jpg")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/quxiaox.jpg")
     End Sub
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 

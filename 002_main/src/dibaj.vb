@@ -6,10 +6,11 @@ Public Class dibaj
     Dim jib As Integer
 
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs1.png")
+        If Label2.Image Is Nothing Then Label2.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs1.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -24,10 +25,11 @@ Public Class dibaj
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -41,24 +43,24 @@ Public Class dibaj
 
     Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.Click
         If IO.File.Exists(Application.StartupPath & "\zbsy.dll") Then
-            ' The existence check uses StartupPath, but LoadFrom gets a bare file name, which
-            ' resolves against the current working directory.
             Dim myAss As Reflection.Assembly _
-       = Reflection.Assembly.LoadFrom("zbsy.dll")
+       = Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             ' Passing False makes GetType return Nothing instead of throwing when the type is
             ' absent.
             Dim FrmType As Type = myAss.GetType("zbsy.zbsy", False)
             Dim newinst As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(FrmType), System.Windows.Forms.Form)
             newinst.ShowDialog()
+            newinst.Dispose()
         Else
             ' Records the missing module's file name in xiaz.txt, replacing earlier content,
             ' before the downloader form opens.
             Call xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll")
             Dim myAss As Reflection.Assembly _
-      = Reflection.Assembly.LoadFrom("xiazaid.dll")
+      = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim FrmType As Type = myAss.GetType("xiazaid.xiazaid", False)
             Dim newinst As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(FrmType), System.Windows.Forms.Form)
             newinst.ShowDialog()
+            newinst.Dispose()
         End If
     End Sub
 
@@ -123,10 +125,11 @@ Public Class dibaj
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs2.png")
+        If Label3.Image Is Nothing Then Label3.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs2.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -141,25 +144,28 @@ Public Class dibaj
     Private Sub Label3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.Click
         If IO.File.Exists(Application.StartupPath & "\sfkz.dll") Then
             Dim myAss As Reflection.Assembly _
-       = Reflection.Assembly.LoadFrom("sfkz.dll")
+       = Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim FrmType As Type = myAss.GetType("sfkz.sfkz", False)
             Dim newinst As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(FrmType), System.Windows.Forms.Form)
             newinst.ShowDialog()
+            newinst.Dispose()
         Else
             Call xieru(Application.StartupPath & "\figures\xiaz.txt", "sfkz.dll")
             Dim myAss As Reflection.Assembly _
-      = Reflection.Assembly.LoadFrom("xiazaid.dll")
+      = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim FrmType As Type = myAss.GetType("xiazaid.xiazaid", False)
             Dim newinst As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(FrmType), System.Windows.Forms.Form)
             newinst.ShowDialog()
+            newinst.Dispose()
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/cyl.png")
+        If Label4.Image Is Nothing Then Label4.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/cyl.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
 
@@ -174,17 +180,19 @@ Public Class dibaj
     Private Sub Label4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.Click
         If IO.File.Exists(Application.StartupPath & "\tpwz.dll") Then
             Dim myAss As Reflection.Assembly _
-       = Reflection.Assembly.LoadFrom("tpwz.dll")
+       = Reflection.Assembly.LoadFrom(Application.StartupPath & "\tpwz.dll")
             Dim FrmType As Type = myAss.GetType("tpwz.tpwz", False)
             Dim newinst As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(FrmType), System.Windows.Forms.Form)
             newinst.ShowDialog()
+            newinst.Dispose()
         Else
             Call xieru(Application.StartupPath & "\figures\xiaz.txt", "tpwz.dll")
             Dim myAss As Reflection.Assembly _
-      = Reflection.Assembly.LoadFrom("xiazaid.dll")
+      = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim FrmType As Type = myAss.GetType("xiazaid.xiazaid", False)
             Dim newinst As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(FrmType), System.Windows.Forms.Form)
             newinst.ShowDialog()
+            newinst.Dispose()
         End If
     End Sub
 

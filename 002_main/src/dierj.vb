@@ -9,11 +9,12 @@ Public Class dierj
     Dim yan As New yanzh
 
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        ' The hover image is reloaded from disk on every mouse move over the button.
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/fso.png")
+        ' The hover image is read from disk on the first mouse move over the button.
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/fso.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
     Private Sub Label2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseDown
@@ -24,9 +25,10 @@ Public Class dierj
         Label2.Top = Label2.Top - 1
     End Sub
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
     Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseDown
@@ -43,16 +45,16 @@ Public Class dierj
             ' ShowDialog is modal, so this screen waits until the module form closes.
             Dim f As Form = TryCast(Activator.CreateInstance(t), Form)
             f.ShowDialog()
+            f.Dispose()
         Else
             ' Overwrites figures\xiaz.txt with the missing module's file name, then opens the
             ' downloader.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ciyld.dll")
-            ' Unlike the module path, this path is relative and resolves against the current
-            ' directory.
-            Dim at = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim at = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim tt = at.GetType("xiazaid.xiazaid")
             Dim ft As Form = TryCast(Activator.CreateInstance(tt), Form)
             ft.ShowDialog()
+            ft.Dispose()
         End If
     End Sub
 
@@ -114,19 +116,22 @@ Public Class dierj
             Dim t As Type = a.GetType("ciyld.ciyld")
             Dim f As Form = TryCast(Activator.CreateInstance(t), Form)
             f.ShowDialog()
+            f.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ciyld.dll")
-            Dim at = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim at = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim tt = at.GetType("xiazaid.xiazaid")
             Dim ft As Form = TryCast(Activator.CreateInstance(tt), Form)
             ft.ShowDialog()
+            ft.Dispose()
         End If
     End Sub
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = Image.FromFile(Application.StartupPath & "/image/tpl.png")
+        If Label4.Image Is Nothing Then Label4.Image = Image.FromFile(Application.StartupPath & "/image/tpl.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
     Private Sub Label4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseDown
@@ -142,12 +147,14 @@ Public Class dierj
             Dim t As Type = a.GetType("ciylsd.ciylsd")
             Dim f As Form = TryCast(Activator.CreateInstance(t), Form)
             f.ShowDialog()
+            f.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ciylsd.dll")
-            Dim at = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim at = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim tt = at.GetType("xiazaid.xiazaid")
             Dim ft As Form = TryCast(Activator.CreateInstance(tt), Form)
             ft.ShowDialog()
+            ft.Dispose()
         End If
     End Sub
 End Class

@@ -10,10 +10,11 @@ Public Class dijiuj
     Dim yan As New yanzh
     Dim jib As Integer
     Private Sub Label2_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/xxs1.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/xxs1.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -28,10 +29,11 @@ Public Class dijiuj
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -46,21 +48,21 @@ Public Class dijiuj
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         If File.Exists(Application.StartupPath & "\zbsy.dll") Then
             Dim loa5 As System.Reflection.Assembly
-            ' LoadFrom gets a relative name, which resolves against the current directory, while
-            ' File.Exists checks StartupPath. This only works when both are the same folder.
-            loa5 = System.Reflection.Assembly.LoadFrom("zbsy.dll")
+            loa5 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             Dim tpes5 As Type = loa5.GetType("zbsy.zbsy", False)
             ' The module is shown modally, so this screen waits until it closes.
             Dim fors5 As Form = TryCast(Activator.CreateInstance(tpes5), Form)
             fors5.ShowDialog()
+            fors5.Dispose()
         Else
             ' The missing module's file name overwrites xiaz.txt before the downloader opens.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll")
             Dim loa2 As System.Reflection.Assembly
-            loa2 = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            loa2 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim tpes2 As Type = loa2.GetType("xiazaid.xiazaid", False)
             Dim fors2 As Form = TryCast(Activator.CreateInstance(tpes2), Form)
             fors2.ShowDialog()
+            fors2.Dispose()
         End If
     End Sub
 
@@ -121,10 +123,11 @@ Public Class dijiuj
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = Image.FromFile(Application.StartupPath & "/image/xxs2.png")
+        If Label3.Image Is Nothing Then Label3.Image = Image.FromFile(Application.StartupPath & "/image/xxs2.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -139,25 +142,28 @@ Public Class dijiuj
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         If File.Exists(Application.StartupPath & "\sfkz.dll") Then
             Dim loa3 As System.Reflection.Assembly
-            loa3 = System.Reflection.Assembly.LoadFrom("sfkz.dll")
+            loa3 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim tpes3 As Type = loa3.GetType("sfkz.sfkz", False)
             Dim fors3 As Form = TryCast(Activator.CreateInstance(tpes3), Form)
             fors3.ShowDialog()
+            fors3.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "sfkz.dll")
             Dim loa2 As System.Reflection.Assembly
-            loa2 = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            loa2 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim tpes2 As Type = loa2.GetType("xiazaid.xiazaid", False)
             Dim fors2 As Form = TryCast(Activator.CreateInstance(tpes2), Form)
             fors2.ShowDialog()
+            fors2.Dispose()
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = Image.FromFile(Application.StartupPath & "/image/hjo.png")
+        If Label4.Image Is Nothing Then Label4.Image = Image.FromFile(Application.StartupPath & "/image/hjo.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
 
@@ -172,17 +178,19 @@ Public Class dijiuj
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         If File.Exists(Application.StartupPath & "\ljnl.dll") Then
             Dim loa4 As System.Reflection.Assembly
-            loa4 = System.Reflection.Assembly.LoadFrom("ljnl.dll")
+            loa4 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\ljnl.dll")
             Dim tpes4 As Type = loa4.GetType("ljnl.ljnl", False)
             Dim fors4 As Form = TryCast(Activator.CreateInstance(tpes4), Form)
             fors4.ShowDialog()
+            fors4.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ljnl.dll")
             Dim loa2 As System.Reflection.Assembly
-            loa2 = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            loa2 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim tpes2 As Type = loa2.GetType("xiazaid.xiazaid", False)
             Dim fors2 As Form = TryCast(Activator.CreateInstance(tpes2), Form)
             fors2.ShowDialog()
+            fors2.Dispose()
         End If
     End Sub
 

@@ -13,14 +13,15 @@ Imports System.Web
 Public Class diliuj
     Dim yan As New yanzh
     ''' <summary>
-    ''' The hover picture is read from disk on every move event. MouseLeave clears it, so it shows
-    ''' only while the pointer is over the label.
+    ''' The hover picture is read from disk on the first move event. MouseLeave disposes it, so it
+    ''' shows only while the pointer is over the label.
     ''' </summary>
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxs1.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxs1.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -38,10 +39,11 @@ Public Class diliuj
 
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath + "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath + "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -60,19 +62,21 @@ Public Class diliuj
     ''' </summary>
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         If (System.IO.File.Exists(Application.StartupPath + "\zbsy.dll")) Then
-            Dim zc As Assembly = Assembly.LoadFrom("zbsy.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             Dim typeFormZC As Type = zc.GetType("zbsy.zbsy", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             ' ShowDialog blocks this screen until the module closes.
             frmzc.ShowDialog()
+            frmzc.Dispose()
         Else
             ' The file is overwritten, so it holds only this DLL name. It is written before the
             ' downloader form is created.
             xieru(Application.StartupPath + "\figures\xiaz.txt", "zbsy.dll")
-            Dim zc As Assembly = Assembly.LoadFrom("xiazaid.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim typeFormZC As Type = zc.GetType("xiazaid.xiazaid", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         End If
     End Sub
 
@@ -123,10 +127,11 @@ Public Class diliuj
 
    
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = Image.FromFile(Application.StartupPath + "/image/xxs2.png")
+        If Label3.Image Is Nothing Then Label3.Image = Image.FromFile(Application.StartupPath + "/image/xxs2.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -141,25 +146,28 @@ Public Class diliuj
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         ' Same load-or-download flow as Label2, for sfkz.sfkz.
         If (System.IO.File.Exists(Application.StartupPath + "\sfkz.dll")) Then
-            Dim zc As Assembly = Assembly.LoadFrom("sfkz.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim typeFormZC As Type = zc.GetType("sfkz.sfkz", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         Else
             xieru(Application.StartupPath + "\figures\xiaz.txt", "sfkz.dll")
-            Dim zc As Assembly = Assembly.LoadFrom("xiazaid.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim typeFormZC As Type = zc.GetType("xiazaid.xiazaid", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         End If
     End Sub
 
 
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = Image.FromFile(Application.StartupPath + "/image/xxo.png")
+        If Label4.Image Is Nothing Then Label4.Image = Image.FromFile(Application.StartupPath + "/image/xxo.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
 
@@ -174,16 +182,18 @@ Public Class diliuj
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         ' Same load-or-download flow as Label2, for ssydd.ssydd.
         If (System.IO.File.Exists(Application.StartupPath + "\ssydd.dll")) Then
-            Dim zc As Assembly = Assembly.LoadFrom("ssydd.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\ssydd.dll")
             Dim typeFormZC As Type = zc.GetType("ssydd.ssydd", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         Else
             xieru(Application.StartupPath + "\figures\xiaz.txt", "ssydd.dll")
-            Dim zc As Assembly = Assembly.LoadFrom("xiazaid.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim typeFormZC As Type = zc.GetType("xiazaid.xiazaid", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         End If
     End Sub
 End Class

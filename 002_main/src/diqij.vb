@@ -14,14 +14,15 @@ Imports System.Web
 Public Class diqij
     Dim yan As New yanzh
     ''' <summary>
-    ''' The picture is reloaded from disk on each move. MouseLeave clears it so it shows only while
+    ''' The picture is read from disk on the first move. MouseLeave disposes it so it shows only while
     ''' hovering.
     ''' </summary>
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxj.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxj.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -44,19 +45,21 @@ Public Class diqij
     ''' </summary>
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         If (System.IO.File.Exists(Application.StartupPath + "\sjyd.dll")) Then
-            Dim zc As Assembly = Assembly.LoadFrom("sjyd.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\sjyd.dll")
             Dim typeFormZC As Type = zc.GetType("sjyd.sjyd", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             ' Modal, so this screen waits until the module closes.
             frmzc.ShowDialog()
+            frmzc.Dispose()
         Else
             ' The name overwrites the file, so only this DLL is listed. It is written before the
             ' downloader form is created.
             xieru(Application.StartupPath + "\figures\xiaz.txt", "sjyd.dll")
-            Dim zc As Assembly = Assembly.LoadFrom("xiazaid.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim typeFormZC As Type = zc.GetType("xiazaid.xiazaid", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         End If
     End Sub
 
@@ -105,10 +108,11 @@ Public Class diqij
     ''' Same hover picture handling as Label2, with its own image.
     ''' </summary>
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = Image.FromFile(Application.StartupPath + "/image/ceshi.png")
+        If Label4.Image Is Nothing Then Label4.Image = Image.FromFile(Application.StartupPath + "/image/ceshi.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
 
@@ -125,16 +129,18 @@ Public Class diqij
     ''' </summary>
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         If (System.IO.File.Exists(Application.StartupPath + "\ydjc.dll")) Then
-            Dim zc As Assembly = Assembly.LoadFrom("ydjc.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\ydjc.dll")
             Dim typeFormZC As Type = zc.GetType("ydjc.ydjc", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         Else
             xieru(Application.StartupPath + "\figures\xiaz.txt", "ydjc.dll")
-            Dim zc As Assembly = Assembly.LoadFrom("xiazaid.dll")
+            Dim zc As Assembly = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim typeFormZC As Type = zc.GetType("xiazaid.xiazaid", False)
             Dim frmzc As Form = TryCast(Activator.CreateInstance(typeFormZC), Form)
             frmzc.ShowDialog()
+            frmzc.Dispose()
         End If
     End Sub
 

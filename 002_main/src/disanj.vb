@@ -10,9 +10,10 @@ Public Class disanj
     Dim yan As New yanzh
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
         ' The highlight file must exist under the image folder, or FromFile throws.
-        Me.Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxs1.png")
+        If Me.Label2.Image Is Nothing Then Me.Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxs1.png")
     End Sub
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Me.Label2.Image IsNot Nothing Then Me.Label2.Image.Dispose()
         Me.Label2.Image = Nothing
     End Sub
     Private Sub Label2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseDown
@@ -24,9 +25,10 @@ Public Class disanj
         Me.Label2.Top = Me.Label2.Top - 1
     End Sub
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Me.Label1.Image = Image.FromFile(Application.StartupPath + "/image/shengji.png")
+        If Me.Label1.Image Is Nothing Then Me.Label1.Image = Image.FromFile(Application.StartupPath + "/image/shengji.png")
     End Sub
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Me.Label1.Image IsNot Nothing Then Me.Label1.Image.Dispose()
         Me.Label1.Image = Nothing
     End Sub
     Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseDown
@@ -37,20 +39,22 @@ Public Class disanj
     End Sub
     Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.Click
         If System.IO.File.Exists(Application.StartupPath + "\zbsy.dll") = True Then
-            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("zbsy.dll")
+            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             ' With False, a missing type gives Nothing instead of an exception. The namespace and
             ' the class must both match the module name.
             Dim myt As Type = myass.GetType("zbsy.zbsy", False)
             Dim myform As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(myt), Form)
             myform.ShowDialog()
+            myform.Dispose()
         Else
             ' The file is overwritten with only the module name, and this happens before the
             ' downloader form opens.
             xieru(Application.StartupPath + "\figures\xiaz.txt", "zbsy.dll")
-            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim myt As Type = myass.GetType("xiazaid.xiazaid", False)
             Dim myform As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(myt), Form)
             myform.ShowDialog()
+            myform.Dispose()
         End If
     End Sub
     Private Sub Label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.Click
@@ -110,9 +114,10 @@ Public Class disanj
         sw.Close()
     End Sub
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Me.Label3.Image = Image.FromFile(Application.StartupPath + "/image/xxs2.png")
+        If Me.Label3.Image Is Nothing Then Me.Label3.Image = Image.FromFile(Application.StartupPath + "/image/xxs2.png")
     End Sub
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Me.Label3.Image IsNot Nothing Then Me.Label3.Image.Dispose()
         Me.Label3.Image = Nothing
     End Sub
     Private Sub Label3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseDown
@@ -123,23 +128,26 @@ Public Class disanj
     End Sub
     Private Sub Label3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.Click
         If System.IO.File.Exists(Application.StartupPath + "\sfkz.dll") = True Then
-            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("sfkz.dll")
+            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim myt As Type = myass.GetType("sfkz.sfkz", False)
             Dim myform As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(myt), Form)
             myform.ShowDialog()
+            myform.Dispose()
         Else
             xieru(Application.StartupPath + "\figures\xiaz.txt", "sfkz.dll")
-            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim myt As Type = myass.GetType("xiazaid.xiazaid", False)
             Dim myform As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(myt), Form)
             myform.ShowDialog()
+            myform.Dispose()
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Me.Label4.Image = Image.FromFile(Application.StartupPath + "/image/cyl.png")
+        If Me.Label4.Image Is Nothing Then Me.Label4.Image = Image.FromFile(Application.StartupPath + "/image/cyl.png")
     End Sub
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Me.Label4.Image IsNot Nothing Then Me.Label4.Image.Dispose()
         Me.Label4.Image = Nothing
     End Sub
     Private Sub Label4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseDown
@@ -150,16 +158,18 @@ Public Class disanj
     End Sub
     Private Sub Label4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.Click
         If System.IO.File.Exists(Application.StartupPath + "\tpwz.dll") = True Then
-            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("tpwz.dll")
+            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\tpwz.dll")
             Dim myt As Type = myass.GetType("tpwz.tpwz", False)
             Dim myform As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(myt), Form)
             myform.ShowDialog()
+            myform.Dispose()
         Else
             xieru(Application.StartupPath + "\figures\xiaz.txt", "tpwz.dll")
-            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim myass As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim myt As Type = myass.GetType("xiazaid.xiazaid", False)
             Dim myform As System.Windows.Forms.Form = TryCast(Activator.CreateInstance(myt), Form)
             myform.ShowDialog()
+            myform.Dispose()
         End If
     End Sub
 End Class

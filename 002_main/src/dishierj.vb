@@ -2,10 +2,11 @@ Public Class dishierj
     Dim yan As New yanzh
     Dim jib As Integer
     Private Sub Label2_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxj.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath + "/image/xxj.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
     Private Sub Label2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseDown
@@ -19,20 +20,22 @@ Public Class dishierj
     End Sub
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         If System.IO.File.Exists(Application.StartupPath + "\sjyd.dll") Then
-            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom("sjyd.dll") 'DLL中所有类型的容器
+            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\sjyd.dll") 'DLL中所有类型的容器
             Dim Type As Type = AssObj.GetType("sjyd.sjyd", False) 'DLL中要读取的类型
             Dim FormObj As Form = TryCast(Activator.CreateInstance(Type), Form) '启动Form窗体的实例
 
             FormObj.ShowDialog()
+            FormObj.Dispose()
         Else
             ' This overwrites xiaz.txt with just the missing module's file name, which is how the
             ' name reaches the downloader. It is written before the downloader opens.
             xieru(Application.StartupPath + "\figures\xiaz.txt", "sjyd.dll")
-            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll") 'DLL中所有类型的容器
+            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll") 'DLL中所有类型的容器
             Dim Type As Type = AssObj.GetType("xiazaid.xiazaid", False) 'DLL中要读取的类型
             Dim FormObj As Form = TryCast(Activator.CreateInstance(Type), Form) '启动Form窗体的实例
 
             FormObj.ShowDialog()
+            FormObj.Dispose()
         End If
     End Sub
 
@@ -84,10 +87,11 @@ Public Class dishierj
         wr.Close()
     End Sub
     Private Sub Label4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = Image.FromFile(Application.StartupPath + "/image/ceshi.png")
+        If Label4.Image Is Nothing Then Label4.Image = Image.FromFile(Application.StartupPath + "/image/ceshi.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
     Private Sub Label4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseDown
@@ -99,18 +103,20 @@ Public Class dishierj
     End Sub
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         If System.IO.File.Exists(Application.StartupPath + "\ydjc.dll") Then
-            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom("ydjc.dll") 'DLL中所有类型的容器
+            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\ydjc.dll") 'DLL中所有类型的容器
             Dim Type As Type = AssObj.GetType("ydjc.ydjc", False) 'DLL中要读取的类型
             Dim FormObj As Form = TryCast(Activator.CreateInstance(Type), Form) '启动Form窗体的实例
 
             FormObj.ShowDialog()
+            FormObj.Dispose()
         Else
             xieru(Application.StartupPath + "\figures\xiaz.txt", "ydjc.dll")
-            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll") 'DLL中所有类型的容器
+            Dim AssObj As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll") 'DLL中所有类型的容器
             Dim Type As Type = AssObj.GetType("xiazaid.xiazaid", False) 'DLL中要读取的类型
             Dim FormObj As Form = TryCast(Activator.CreateInstance(Type), Form) '启动Form窗体的实例
 
             FormObj.ShowDialog()
+            FormObj.Dispose()
         End If
     End Sub
     ''' <summary>

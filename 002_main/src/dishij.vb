@@ -7,12 +7,13 @@ Public Class dishij
     Dim yan As New yanzh
     Dim jib As Integer
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        ' The image is loaded from disk on each move and cleared in MouseLeave. A missing file
+        ' The image is loaded from disk on the first move and disposed in MouseLeave. A missing file
         ' throws.
-        Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs1.png")
+        If Me.Label2.Image Is Nothing Then Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs1.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Me.Label2.Image IsNot Nothing Then Me.Label2.Image.Dispose()
         Me.Label2.Image = Nothing
     End Sub
 
@@ -26,10 +27,11 @@ Public Class dishij
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Me.Label1.Image Is Nothing Then Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Me.Label1.Image IsNot Nothing Then Me.Label1.Image.Dispose()
         Me.Label1.Image = Nothing
     End Sub
 
@@ -43,24 +45,24 @@ Public Class dishij
 
     Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.Click
         If System.IO.File.Exists(Application.StartupPath & "\zbsy.dll") Then
-            ' LoadFrom resolves the bare name against the current directory, so this assumes it is
-            ' the startup folder checked above.
-            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("zbsy.dll")
+            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             ' With throwOnError False, a missing type gives Nothing, and CreateInstance then
             ' throws.
             Dim t As Type = asse.GetType("zbsy.zbsy", False)
             Dim f As System.Windows.Forms.Form
             f = TryCast(Activator.CreateInstance(t), System.Windows.Forms.Form)
             f.ShowDialog()
+            f.Dispose()
         Else
             ' The missing module's file name is written to xiaz.txt, replacing its contents,
             ' before the downloader opens.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll")
-            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = asse.GetType("xiazaid.xiazaid", False)
             Dim f As System.Windows.Forms.Form
             f = TryCast(Activator.CreateInstance(t), System.Windows.Forms.Form)
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 
@@ -116,10 +118,11 @@ Public Class dishij
 
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs2.png")
+        If Me.Label3.Image Is Nothing Then Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs2.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Me.Label3.Image IsNot Nothing Then Me.Label3.Image.Dispose()
         Me.Label3.Image = Nothing
     End Sub
 
@@ -133,26 +136,29 @@ Public Class dishij
 
     Private Sub Label3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.Click
         If System.IO.File.Exists(Application.StartupPath & "\sfkz.dll") Then
-            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("sfkz.dll")
+            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim t As Type = asse.GetType("sfkz.sfkz", False)
             Dim f As System.Windows.Forms.Form
             f = TryCast(Activator.CreateInstance(t), System.Windows.Forms.Form)
             f.ShowDialog()
+            f.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "sfkz.dll")
-            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = asse.GetType("xiazaid.xiazaid", False)
             Dim f As System.Windows.Forms.Form
             f = TryCast(Activator.CreateInstance(t), System.Windows.Forms.Form)
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Me.Label4.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/ynqo.png")
+        If Me.Label4.Image Is Nothing Then Me.Label4.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/ynqo.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Me.Label4.Image IsNot Nothing Then Me.Label4.Image.Dispose()
         Me.Label4.Image = Nothing
     End Sub
 
@@ -166,18 +172,20 @@ Public Class dishij
 
     Private Sub Label4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.Click
         If System.IO.File.Exists(Application.StartupPath & "\ssyd.dll") Then
-            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("ssyd.dll")
+            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\ssyd.dll")
             Dim t As Type = asse.GetType("ssyd.ssyd", False)
             Dim f As System.Windows.Forms.Form
             f = TryCast(Activator.CreateInstance(t), System.Windows.Forms.Form)
             f.ShowDialog()
+            f.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ssyd.dll")
-            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim asse As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = asse.GetType("xiazaid.xiazaid", False)
             Dim f As System.Windows.Forms.Form
             f = TryCast(Activator.CreateInstance(t), System.Windows.Forms.Form)
             f.ShowDialog()
+            f.Dispose()
         End If
     End Sub
 

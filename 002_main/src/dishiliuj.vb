@@ -6,9 +6,10 @@ Public Class dishiliuj
     Dim yan As New yanzh
     ' 启用移动添加鼠标事件。
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/hjo.png") '设置label2的背景图片
+        If Me.Label2.Image Is Nothing Then Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/hjo.png") '设置label2的背景图片
     End Sub
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Me.Label2.Image IsNot Nothing Then Me.Label2.Image.Dispose()
         Me.Label2.Image = Nothing             '恢复原来背景图片
     End Sub
     ''' <summary>
@@ -23,9 +24,10 @@ Public Class dishiliuj
     End Sub
     '按钮二的三个函数样式
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/shengji.png") '设置label1的背景图片
+        If Me.Label1.Image Is Nothing Then Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/shengji.png") '设置label1的背景图片
     End Sub
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Me.Label1.Image IsNot Nothing Then Me.Label1.Image.Dispose()
         Me.Label1.Image = Nothing             '恢复原来背景图片
     End Sub
     Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseDown
@@ -39,22 +41,24 @@ Public Class dishiliuj
         ' The module's form is shown modally, so it must be closed before this screen responds
         ' again.
         If System.IO.File.Exists(Application.StartupPath + "\hjsw.dll") = True Then
-            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("hjsw.dll")
+            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\hjsw.dll")
             Dim type1 As Type = assem.GetType("hjsw.hjsw", False)
             Dim fm As Form
             fm = TryCast(Activator.CreateInstance(type1), Form)
             fm.ShowDialog()
+            fm.Dispose()
         Else
 
             ' The module name must be in xiaz.txt before the downloader is shown. Nothing is
             ' opened after the downloader closes, so a second click runs the new module.
             xieru(Application.StartupPath + "\figures\xiaz.txt", "hjsw.dll")
 
-            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim type1 As Type = assem.GetType("xiazaid.xiazaid", False)
             Dim fm As Form
             fm = TryCast(Activator.CreateInstance(type1), Form)
             fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 
@@ -117,9 +121,10 @@ Public Class dishiliuj
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/xxj.png") '设置label3的背景图片
+        If Me.Label3.Image Is Nothing Then Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/xxj.png") '设置label3的背景图片
     End Sub
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Me.Label3.Image IsNot Nothing Then Me.Label3.Image.Dispose()
         Me.Label3.Image = Nothing             '恢复原来背景图片
     End Sub
     Private Sub Label3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseDown
@@ -130,20 +135,22 @@ Public Class dishiliuj
     End Sub
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         If System.IO.File.Exists(Application.StartupPath + "\xxjy.dll") = True Then
-            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xxjy.dll")
+            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xxjy.dll")
             Dim type1 As Type = assem.GetType("xxjy.xxjy", False)
             Dim fm As Form
             fm = TryCast(Activator.CreateInstance(type1), Form)
             fm.ShowDialog()
+            fm.Dispose()
         Else
 
             xieru(Application.StartupPath + "\figures\xiaz.txt", "xxjy.dll")
 
-            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim assem As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim type1 As Type = assem.GetType("xiazaid.xiazaid", False)
             Dim fm As Form
             fm = TryCast(Activator.CreateInstance(type1), Form)
             fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 End Class

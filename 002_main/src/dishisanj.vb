@@ -6,12 +6,13 @@ Imports System.IO
 ''' </summary>
 Public Class dishisanj
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/hjo.png")
+        If Me.Label2.Image Is Nothing Then Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/hjo.png")
     End Sub
 
 
     Dim yan As New yanzh
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Me.Label2.Image IsNot Nothing Then Me.Label2.Image.Dispose()
         Me.Label2.Image = Nothing
     End Sub
     Private Sub Label2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseDown
@@ -24,9 +25,10 @@ Public Class dishisanj
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Me.Label1.Image Is Nothing Then Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Me.Label1.Image IsNot Nothing Then Me.Label1.Image.Dispose()
         Me.Label1.Image = Nothing
     End Sub
     Private Sub Label1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseDown
@@ -39,20 +41,22 @@ Public Class dishisanj
     Private Sub Label2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.Click
 
         If IO.File.Exists(Application.StartupPath + "\hjsw.dll") Then
-            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("hjsw.dll")
+            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\hjsw.dll")
             Dim frmtyp As Type = ass.GetType("hjsw.hjsw")
             ' The module must define hjsw.hjsw as a Form with a parameterless constructor;
             ' ShowDialog keeps this menu blocked until it closes.
             Dim frm As Form = TryCast(Activator.CreateInstance(frmtyp), Form)
             frm.ShowDialog()
+            frm.Dispose()
         Else
             ' xiaz.txt is overwritten with just this module's file name before the download form
             ' opens, so it holds only the latest request.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "hjsw.dll")
-            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim frmtyp As Type = ass.GetType("xiazaid.xiazaid")
             Dim frm As Form = TryCast(Activator.CreateInstance(frmtyp), Form)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -109,9 +113,10 @@ Public Class dishisanj
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxj.png")
+        If Me.Label3.Image Is Nothing Then Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxj.png")
     End Sub
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Me.Label3.Image IsNot Nothing Then Me.Label3.Image.Dispose()
         Me.Label3.Image = Nothing
     End Sub
     Private Sub Label3_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseDown
@@ -123,23 +128,26 @@ Public Class dishisanj
 
     Private Sub Label3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.Click
         If IO.File.Exists(Application.StartupPath + "\xxjy.dll") Then
-            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("xxjy.dll")
+            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xxjy.dll")
             Dim frmtyp As Type = ass.GetType("xxjy.xxjy")
             Dim frm As Form = TryCast(Activator.CreateInstance(frmtyp), Form)
             frm.ShowDialog()
+            frm.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "xxjy.dll")
-            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim frmtyp As Type = ass.GetType("xiazaid.xiazaid")
             Dim frm As Form = TryCast(Activator.CreateInstance(frmtyp), Form)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Me.Label4.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxo.png")
+        If Me.Label4.Image Is Nothing Then Me.Label4.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxo.png")
     End Sub
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Me.Label4.Image IsNot Nothing Then Me.Label4.Image.Dispose()
         Me.Label4.Image = Nothing
     End Sub
     Private Sub Label4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseDown
@@ -153,16 +161,18 @@ Public Class dishisanj
     Private Sub Label4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.Click
 
         If IO.File.Exists(Application.StartupPath + "\xinx.dll") Then
-            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("xinx.dll")
+            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xinx.dll")
             Dim frmtyp As Type = ass.GetType("xinx.xinx")
             Dim frm As Form = TryCast(Activator.CreateInstance(frmtyp), Form)
             frm.ShowDialog()
+            frm.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "xinx.dll")
-            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim ass As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim frmtyp As Type = ass.GetType("xiazaid.xiazaid")
             Dim frm As Form = TryCast(Activator.CreateInstance(frmtyp), Form)
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 End Class

@@ -5,10 +5,11 @@
 Public Class dishiwuj
     Dim yan As New yanzh
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/hjo.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/hjo.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -25,10 +26,11 @@ Public Class dishiwuj
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -44,18 +46,20 @@ Public Class dishiwuj
         ' With the module DLL present the module opens directly. Otherwise the downloader is
         ' opened for it.
         If System.IO.File.Exists(Application.StartupPath & "\hjsw.dll") Then
-            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom("hjsw.dll")
+            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\hjsw.dll")
             Dim t As Type = asm.GetType("hjsw.hjsw", False)
             Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
             fm.ShowDialog()
+            fm.Dispose()
         Else
             ' Stores the missing module's name in xiaz.txt, replacing earlier content, before the
             ' downloader form is shown.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "hjsw.dll")
-            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = asm.GetType("xiazaid.xiazaid", False)
             Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
             fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 
@@ -113,10 +117,11 @@ Public Class dishiwuj
         sw.Close()
     End Sub
     Private Sub Label3_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = Image.FromFile(Application.StartupPath & "/image/xxj.png")
+        If Label3.Image Is Nothing Then Label3.Image = Image.FromFile(Application.StartupPath & "/image/xxj.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -130,16 +135,18 @@ Public Class dishiwuj
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         If System.IO.File.Exists(Application.StartupPath & "\xxjy.dll") Then
-            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom("xxjy.dll")
+            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xxjy.dll")
             Dim t As Type = asm.GetType("xxjy.xxjy", False)
             Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
             fm.ShowDialog()
+            fm.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "xxjy.dll")
-            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim asm As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = asm.GetType("xiazaid.xiazaid", False)
             Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
             fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 End Class

@@ -5,11 +5,12 @@ Public Class dishiyij
     Dim yan As New yanzh
     Dim jib As Integer
     Private Sub Label2_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        ' The hover image is reloaded from disk on every mouse move and cleared on MouseLeave.
-        Label2.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs1.png")
+        ' The hover image is read from disk on the first mouse move and disposed on MouseLeave.
+        If Label2.Image Is Nothing Then Label2.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs1.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -21,10 +22,11 @@ Public Class dishiyij
         Label2.Top = Label2.Top - 1
     End Sub
     Private Sub Label1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -38,22 +40,21 @@ Public Class dishiyij
 
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         If File.Exists(Application.StartupPath + "\zbsy.dll") Then
-            ' File.Exists checks the startup folder, but LoadFrom with a bare file name resolves
-            ' against the current directory. The two agree only while the current directory is the
-            ' startup folder.
-            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("zbsy.dll")
+            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             Dim type As System.Type = dll.GetType("zbsy.zbsy", False)
             ' TryCast yields Nothing if the type is not a Form.
             Dim obj As Form = TryCast(System.Activator.CreateInstance(type), Form)
             obj.ShowDialog()
+            obj.Dispose()
         Else
             ' xiaz.txt is overwritten with only the missing dll's file name. It is written before
             ' the xiazaid form opens.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll")
-            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim type As System.Type = dll.GetType("xiazaid.xiazaid", False)
             Dim obj As Form = TryCast(System.Activator.CreateInstance(type), Form)
             obj.ShowDialog()
+            obj.Dispose()
         End If
     End Sub
 
@@ -111,10 +112,11 @@ Public Class dishiyij
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs2.png")
+        If Label3.Image Is Nothing Then Label3.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxs2.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -127,24 +129,27 @@ Public Class dishiyij
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         If File.Exists(Application.StartupPath + "\sfkz.dll") Then
-            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("sfkz.dll")
+            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim type As System.Type = dll.GetType("sfkz.sfkz", False)
             Dim obj As Form = TryCast(System.Activator.CreateInstance(type), Form)
             obj.ShowDialog()
+            obj.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "sfkz.dll")
-            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim type As System.Type = dll.GetType("xiazaid.xiazaid", False)
             Dim obj As Form = TryCast(System.Activator.CreateInstance(type), Form)
             obj.ShowDialog()
+            obj.Dispose()
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxo.png")
+        If Label4.Image Is Nothing Then Label4.Image = System.Drawing.Bitmap.FromFile(Application.StartupPath & "/image/xxo.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
 
@@ -157,16 +162,18 @@ Public Class dishiyij
 
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         If File.Exists(Application.StartupPath + "\ssydd.dll") Then
-            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("ssydd.dll")
+            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\ssydd.dll")
             Dim type As System.Type = dll.GetType("ssydd.ssydd", False)
             Dim obj As Form = TryCast(System.Activator.CreateInstance(type), Form)
             obj.ShowDialog()
+            obj.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ssydd.dll")
-            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+            Dim dll As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim type As System.Type = dll.GetType("xiazaid.xiazaid", False)
             Dim obj As Form = TryCast(System.Activator.CreateInstance(type), Form)
             obj.ShowDialog()
+            obj.Dispose()
         End If
     End Sub
 

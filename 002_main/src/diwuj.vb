@@ -4,10 +4,11 @@ Imports System.Reflection
 Public Class diwuj
     Dim yan As New yanzh
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/xxs1.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/xxs1.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -20,10 +21,11 @@ Public Class diwuj
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -40,13 +42,17 @@ Public Class diwuj
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
             Dim t As Type = ass.GetType("zbsy.zbsy", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll")
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = ass.GetType("xiazaid.xiazaid", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         End If
     End Sub
 
@@ -97,10 +103,11 @@ Public Class diwuj
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = Image.FromFile(Application.StartupPath & "/image/xxs2.png")
+        If Label3.Image Is Nothing Then Label3.Image = Image.FromFile(Application.StartupPath & "/image/xxs2.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -117,21 +124,26 @@ Public Class diwuj
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
             Dim t As Type = ass.GetType("sfkz.sfkz", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "sfkz.dll")
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = ass.GetType("xiazaid.xiazaid", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         End If
     End Sub
 
     Private Sub Label4_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Label4.Image = Image.FromFile(Application.StartupPath & "/image/ynqo.png")
+        If Label4.Image Is Nothing Then Label4.Image = Image.FromFile(Application.StartupPath & "/image/ynqo.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Label4.Image IsNot Nothing Then Label4.Image.Dispose()
         Label4.Image = Nothing
     End Sub
 
@@ -148,13 +160,17 @@ Public Class diwuj
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\ssyd.dll")
             Dim t As Type = ass.GetType("ssyd.ssyd", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ssyd.dll")
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = ass.GetType("xiazaid.xiazaid", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         End If
     End Sub
 End Class

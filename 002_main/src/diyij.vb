@@ -8,10 +8,11 @@ Imports System.Reflection
 Public Class diyij
     Dim yan As New yanzh
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/yqo.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/yqo.png")
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -24,10 +25,11 @@ Public Class diyij
     End Sub
 
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/shengji.png")
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -44,13 +46,17 @@ Public Class diyij
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\yinqied.dll")
             Dim t As Type = ass.GetType("yinqied.yinqied", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "yinqied.dll")
             Dim ass As Assembly
             ass = Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
             Dim t As Type = ass.GetType("xiazaid.xiazaid", False)
-            TryCast(Activator.CreateInstance(t), Form).ShowDialog()
+            Using f As Form = TryCast(Activator.CreateInstance(t), Form)
+                f.ShowDialog()
+            End Using
         End If
     End Sub
 

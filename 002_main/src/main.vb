@@ -151,12 +151,13 @@ Public Class main
 
     Private Sub Lxiangm_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lxiangm.MouseMove
 
-        Lxiangm.Image = Image.FromFile(Application.StartupPath & "/image/xiangm.png")
+        If Lxiangm.Image Is Nothing Then Lxiangm.Image = Image.FromFile(Application.StartupPath & "/image/xiangm.png")
 
     End Sub
 
     Private Sub Lxiangm_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lxiangm.MouseLeave
 
+        If xiangm = False AndAlso Lxiangm.Image IsNot Nothing Then Lxiangm.Image.Dispose()
         If xiangm = False Then Lxiangm.Image = Nothing
 
     End Sub
@@ -200,11 +201,12 @@ Public Class main
 
     Private Sub Lbaob_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lbaob.MouseMove
 
-        Lbaob.Image = Image.FromFile(Application.StartupPath & "/image/baob.png")
+        If Lbaob.Image Is Nothing Then Lbaob.Image = Image.FromFile(Application.StartupPath & "/image/baob.png")
 
     End Sub
 
     Private Sub Lbaob_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lbaob.MouseLeave
+        If baob = False AndAlso Lbaob.Image IsNot Nothing Then Lbaob.Image.Dispose()
         If baob = False Then Lbaob.Image = Nothing
     End Sub
 
@@ -221,7 +223,7 @@ Public Class main
                     ' The missing module names are written to xiaz.txt, joined by "$", before the
                     ' downloader form is created.
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "yinqied.dll")
-                    Dim dyas1 As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas1 As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     ' GetType with False returns Nothing for an unknown type. CreateInstance then
                     ' throws, which leads to the Catch.
                     Dim cls1 As System.Type = dyas1.GetType("xiazaid.xiazaid", False)
@@ -231,6 +233,7 @@ Public Class main
                     ' ShowDialog blocks, so the lesson page is built only after the downloader
                     ' closes.
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
                 Dim s As New Control()
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
@@ -252,12 +255,13 @@ Public Class main
             If aa = 2 Then
                 If System.IO.File.Exists(Application.StartupPath & "\ciylsd.dll") = False And System.IO.File.Exists(Application.StartupPath & "\ciyld.dll") = False Then
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "ciylsd.dll" & "$" & "ciyld.dll")
-                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
                     Dim dya1 As Object = System.Activator.CreateInstance(cls)
 
                     Dim bb As Form = dya1
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
 
 
@@ -287,12 +291,13 @@ Public Class main
 
                 If System.IO.File.Exists(Application.StartupPath & "\zbsy.dll") = False And System.IO.File.Exists(Application.StartupPath & "\sfkz.dll") = False And System.IO.File.Exists(Application.StartupPath & "\tpwz.dll") = False Then
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "tpwz.dll")
-                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
                     Dim dya1 As Object = System.Activator.CreateInstance(cls)
 
                     Dim bb As Form = dya1
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
 
 
@@ -331,12 +336,13 @@ Public Class main
 
                 If System.IO.File.Exists(Application.StartupPath & "\zbsy.dll") = False And System.IO.File.Exists(Application.StartupPath & "\sfkz.dll") = False And System.IO.File.Exists(Application.StartupPath & "\ljnl.dll") = False Then
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "ljnl.dll")
-                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
                     Dim dya1 As Object = System.Activator.CreateInstance(cls)
 
                     Dim bb As Form = dya1
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
 
                 Dim s As New Control()
@@ -375,12 +381,13 @@ Public Class main
 
                 If System.IO.File.Exists(Application.StartupPath & "\zbsy.dll") = False And System.IO.File.Exists(Application.StartupPath & "\sfkz.dll") = False And System.IO.File.Exists(Application.StartupPath & "\ssyd.dll") = False Then
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "ssyd.dll")
-                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
                     Dim dya1 As Object = System.Activator.CreateInstance(cls)
 
                     Dim bb As Form = dya1
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
 
 
@@ -418,12 +425,13 @@ Public Class main
 
                 If System.IO.File.Exists(Application.StartupPath & "\zbsy.dll") = False And System.IO.File.Exists(Application.StartupPath & "\sfkz.dll") = False And System.IO.File.Exists(Application.StartupPath & "\ssydd.dll") = False Then
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "ssydd.dll")
-                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
                     Dim dya1 As Object = System.Activator.CreateInstance(cls)
 
                     Dim bb As Form = dya1
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
 
 
@@ -461,12 +469,13 @@ Public Class main
 
                 If System.IO.File.Exists(Application.StartupPath & "\sjyd.dll") = False And System.IO.File.Exists(Application.StartupPath & "\ydjc.dll") = False Then
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "sjyd.dll" & "$" & "ydjc.dll")
-                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
                     Dim dya1 As Object = System.Activator.CreateInstance(cls)
 
                     Dim bb As Form = dya1
                     bb.ShowDialog()
+                    bb.Dispose()
                 End If
 
 
@@ -504,11 +513,12 @@ Public Class main
         Catch ex As Exception
             ' Any exception in the branches above lands here, including a failure to load
             ' xiazaid.dll or to create a page.
-            Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim cls As System.Type = dyas.GetType("qidong.qidong", False)
             Dim dya1 As Object = System.Activator.CreateInstance(cls)
             Dim bb As Form = dya1
             bb.ShowDialog()
+            bb.Dispose()
         End Try
 
         ' These lines run whether the Try succeeded or ended in the Catch.
@@ -523,11 +533,12 @@ Public Class main
 
     Private Sub Lfud_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lfud.MouseMove
 
-        Lfud.Image = Image.FromFile(Application.StartupPath & "/image/fud.png")
+        If Lfud.Image Is Nothing Then Lfud.Image = Image.FromFile(Application.StartupPath & "/image/fud.png")
 
     End Sub
 
     Private Sub Lfud_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lfud.MouseLeave
+        If fud = False AndAlso Lfud.Image IsNot Nothing Then Lfud.Image.Dispose()
         If fud = False Then Lfud.Image = Nothing
     End Sub
     Private Sub Lfud_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lfud.Click
@@ -545,10 +556,11 @@ Public Class main
     End Sub
 
     Private Sub Lxiao_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lxiao.MouseMove
-        Lxiao.Image = Image.FromFile(Application.StartupPath & "/image/mino.gif")
+        If Lxiao.Image Is Nothing Then Lxiao.Image = Image.FromFile(Application.StartupPath & "/image/mino.gif")
     End Sub
 
     Private Sub Lxiao_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lxiao.MouseLeave
+        If Lxiao.Image IsNot Nothing Then Lxiao.Image.Dispose()
         Lxiao.Image = Nothing
     End Sub
 
@@ -558,10 +570,11 @@ Public Class main
     End Sub
 
     Private Sub Lguan_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lguan.MouseMove
-        Lguan.Image = Image.FromFile(Application.StartupPath & "/image/closeo.gif")
+        If Lguan.Image Is Nothing Then Lguan.Image = Image.FromFile(Application.StartupPath & "/image/closeo.gif")
     End Sub
 
     Private Sub Lguan_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lguan.MouseLeave
+        If Lguan.Image IsNot Nothing Then Lguan.Image.Dispose()
         Lguan.Image = Nothing
     End Sub
 
@@ -577,10 +590,11 @@ Public Class main
     End Sub
 
     Private Sub Ldengl_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Ldengl.MouseMove
-        Ldengl.Image = Image.FromFile(Application.StartupPath & "/image/dengl.png")
+        If Ldengl.Image Is Nothing Then Ldengl.Image = Image.FromFile(Application.StartupPath & "/image/dengl.png")
     End Sub
 
     Private Sub Ldengl_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ldengl.MouseLeave
+        If Ldengl.Image IsNot Nothing Then Ldengl.Image.Dispose()
         Ldengl.Image = Nothing
     End Sub
 
@@ -598,12 +612,13 @@ Public Class main
 
     Private Sub Lgoum_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lgoum.MouseMove
 
-        Lgoum.Image = Image.FromFile(Application.StartupPath & "/image/goum.png")
+        If Lgoum.Image Is Nothing Then Lgoum.Image = Image.FromFile(Application.StartupPath & "/image/goum.png")
 
     End Sub
 
     Private Sub Lgoum_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lgoum.MouseLeave
 
+        If Lgoum.Image IsNot Nothing Then Lgoum.Image.Dispose()
         Lgoum.Image = Nothing
 
     End Sub
@@ -617,7 +632,7 @@ Public Class main
     End Sub
 
     Private Sub Lgengx_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lgengx.MouseMove
-        Lgengx.Image = Image.FromFile(Application.StartupPath & "/image/gengx.png")
+        If Lgengx.Image Is Nothing Then Lgengx.Image = Image.FromFile(Application.StartupPath & "/image/gengx.png")
 
     End Sub
 
@@ -630,15 +645,17 @@ Public Class main
     End Sub
 
     Private Sub Lgengx_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lgengx.MouseLeave
+        If Lgengx.Image IsNot Nothing Then Lgengx.Image.Dispose()
         Lgengx.Image = Nothing
     End Sub
 
     Private Sub Lzhis_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lzhis.MouseMove
-        Lzhis.Image = Image.FromFile(Application.StartupPath & "/image/zhis.png")
+        If Lzhis.Image Is Nothing Then Lzhis.Image = Image.FromFile(Application.StartupPath & "/image/zhis.png")
 
     End Sub
 
     Private Sub Lzhis_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lzhis.MouseLeave
+        If Lzhis.Image IsNot Nothing Then Lzhis.Image.Dispose()
         Lzhis.Image = Nothing
     End Sub
 
@@ -651,11 +668,12 @@ Public Class main
     End Sub
 
     Private Sub Llunt_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Llunt.MouseMove
-        Llunt.Image = Image.FromFile(Application.StartupPath & "/image/lunt.png")
+        If Llunt.Image Is Nothing Then Llunt.Image = Image.FromFile(Application.StartupPath & "/image/lunt.png")
 
     End Sub
 
     Private Sub Llunt_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Llunt.MouseLeave
+        If Llunt.Image IsNot Nothing Then Llunt.Image.Dispose()
         Llunt.Image = Nothing
     End Sub
 
@@ -669,11 +687,12 @@ Public Class main
 
 
     Private Sub Lshouc_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Lshouc.MouseMove
-        Lshouc.Image = Image.FromFile(Application.StartupPath & "/image/shouc.png")
+        If Lshouc.Image Is Nothing Then Lshouc.Image = Image.FromFile(Application.StartupPath & "/image/shouc.png")
 
     End Sub
 
     Private Sub Lshouc_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lshouc.MouseLeave
+        If Lshouc.Image IsNot Nothing Then Lshouc.Image.Dispose()
         Lshouc.Image = Nothing
     End Sub
 

@@ -1,11 +1,12 @@
 Imports System.IO
 Public Class tpgl
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/daorutp.png")
+        If Label1.Image Is Nothing Then Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/daorutp.png")
 
     End Sub
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -19,11 +20,12 @@ Public Class tpgl
     End Sub
 
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/shanchutp.png")
+        If Label2.Image Is Nothing Then Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/shanchutp.png")
 
     End Sub
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
 
     End Sub
@@ -37,11 +39,12 @@ Public Class tpgl
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/shuaxintp.png")
+        If Label3.Image Is Nothing Then Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath + "/image/shuaxintp.png")
 
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -67,6 +70,7 @@ Public Class tpgl
         ' released before File.Delete can remove that same file.
         If PictureBox1.BackgroundImage IsNot Nothing Then
             PictureBox1.BackgroundImage.Dispose()
+            PictureBox1.BackgroundImage = Nothing
         End If
         PictureBox1.Visible = False
         Dim filename As String
@@ -109,8 +113,8 @@ Public Class tpgl
                     ' "a.jpg".
                     Dim filename() As String = path.Split("\"c, "/"c)
                     Dim lastname As String = filename(filename.Length - 1)
-                    ' CopyTo without overwrite throws if that name already exists in the folder.
-                    file.CopyTo(Application.StartupPath + "/pict/" + lastname)
+                    ' A picture of that name already in the folder is replaced.
+                    file.CopyTo(Application.StartupPath + "/pict/" + lastname, True)
 
                 End If
             Next
@@ -169,7 +173,10 @@ Public Class tpgl
             If ListBox1.SelectedItem <> "" Then
                 PictureBox1.Visible = True
 
+                Dim shown As Image = PictureBox1.BackgroundImage
                 PictureBox1.BackgroundImage = System.Drawing.Image.FromFile(Application.StartupPath + "/pict/" & ListBox1.SelectedItem)
+                ' The picture shown before is released, so its file can be deleted.
+                If shown IsNot Nothing Then shown.Dispose()
 
             End If
         Catch ex As Exception

@@ -3,11 +3,12 @@ Imports System.Text
 Imports system.math
 Public Class wdgl
     Private Sub Label1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Label1.Image = Image.FromFile(Application.StartupPath & "/image/daoruwd.png")
+        If Label1.Image Is Nothing Then Label1.Image = Image.FromFile(Application.StartupPath & "/image/daoruwd.png")
     End Sub
 
 
     Private Sub Label1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Label1.Image IsNot Nothing Then Label1.Image.Dispose()
         Label1.Image = Nothing
     End Sub
 
@@ -24,11 +25,12 @@ Public Class wdgl
     End Sub
 
     Private Sub Label2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        Label2.Image = Image.FromFile(Application.StartupPath & "/image/shuaxinwd.png")
+        If Label2.Image Is Nothing Then Label2.Image = Image.FromFile(Application.StartupPath & "/image/shuaxinwd.png")
     End Sub
 
 
     Private Sub Label2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
+        If Label2.Image IsNot Nothing Then Label2.Image.Dispose()
         Label2.Image = Nothing
     End Sub
 
@@ -43,11 +45,12 @@ Public Class wdgl
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Label3.Image = Image.FromFile(Application.StartupPath & "/image/shanchuwd.png")
+        If Label3.Image Is Nothing Then Label3.Image = Image.FromFile(Application.StartupPath & "/image/shanchuwd.png")
     End Sub
 
 
     Private Sub Label3_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Label3.Image IsNot Nothing Then Label3.Image.Dispose()
         Label3.Image = Nothing
     End Sub
 
@@ -67,9 +70,8 @@ Public Class wdgl
         ListBox1.Items.Clear()
         Dim fpath As String = Application.StartupPath & "/figures\Articles/"
         For Each c As String In Directory.GetFiles(fpath)
-            ' GetFiles returns full paths starting with fpath, so removing fpath leaves the file
-            ' name. Every ".txt" is removed, not only the extension: "a.txt" becomes "a".
-            ListBox1.Items.Add(c.Replace(fpath, "").Replace(".txt", ""))
+            ' Each file is listed by its name without the extension: "a.txt" becomes "a".
+            ListBox1.Items.Add(Path.GetFileNameWithoutExtension(c))
             ' A blank spacer item follows each name, so a blank item can be selected too.
             ListBox1.Items.Add(" ")
         Next
@@ -110,8 +112,9 @@ Public Class wdgl
 
     '----------清空--------------'
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
-        ' With nothing selected, SelectedItem is Nothing, which VB treats as equal to "".
-        If ListBox1.SelectedItem = "" Then
+        ' With nothing selected, SelectedItem is Nothing, which VB treats as equal to "". Trim makes
+        ' a blank spacer item count as no selection too.
+        If Trim(ListBox1.SelectedItem) = "" Then
             MsgBox("请先选择一篇文章")
         Else
             ' The default button is Cancel, so pressing Enter does not delete.
@@ -126,7 +129,7 @@ Public Class wdgl
             ListBox1.Items.Clear()
             Dim fpath As String = Application.StartupPath & "/figures\Articles/"
             For Each c As String In Directory.GetFiles(fpath)
-                ListBox1.Items.Add(c.Replace(fpath, "").Replace(".txt", ""))
+                ListBox1.Items.Add(Path.GetFileNameWithoutExtension(c))
                 ListBox1.Items.Add(" ")
             Next
         End If
@@ -137,7 +140,7 @@ Public Class wdgl
     Private Sub wdgl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim fpath As String = Application.StartupPath & "/figures\Articles/"
         For Each c As String In Directory.GetFiles(fpath)
-            ListBox1.Items.Add(c.Replace(fpath, "").Replace(".txt", ""))
+            ListBox1.Items.Add(Path.GetFileNameWithoutExtension(c))
             ListBox1.Items.Add(" ")
         Next
     End Sub

@@ -10,75 +10,85 @@ Public Class xiangm
     ''' </summary>
     Dim yan As New yanzh
     Private Sub Label2_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
-        ' MouseMove fires on every movement over the tile, so this file is read again on each
-        ' event. A missing image file makes FromFile throw here.
-        Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/yqo.png")
+        ' MouseMove fires on every movement over the tile; the file is read only while no image is
+        ' shown. A missing image file makes FromFile throw here.
+        If Me.Label2.Image Is Nothing Then Me.Label2.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/yqo.png")
     End Sub
     Private Sub Label2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.MouseLeave
         ' Clearing the image lets the transparent label show the form's background picture again.
+        If Me.Label2.Image IsNot Nothing Then Me.Label2.Image.Dispose()
         Me.Label2.Image = Nothing
     End Sub
     Private Sub Label1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
-        Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/fso.png")
+        If Me.Label1.Image Is Nothing Then Me.Label1.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/fso.png")
     End Sub
     Private Sub Label1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1.MouseLeave
+        If Me.Label1.Image IsNot Nothing Then Me.Label1.Image.Dispose()
         Me.Label1.Image = Nothing
     End Sub
 
     Private Sub Label3_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label3.MouseMove
-        Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/tpl.png")
+        If Me.Label3.Image Is Nothing Then Me.Label3.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/tpl.png")
     End Sub
 
     Private Sub Label3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.MouseLeave
+        If Me.Label3.Image IsNot Nothing Then Me.Label3.Image.Dispose()
         Me.Label3.Image = Nothing
     End Sub
     Private Sub Label4_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label4.MouseMove
-        Me.Label4.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/cyl.png")
+        If Me.Label4.Image Is Nothing Then Me.Label4.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/cyl.png")
     End Sub
 
     Private Sub Label4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.MouseLeave
+        If Me.Label4.Image IsNot Nothing Then Me.Label4.Image.Dispose()
         Me.Label4.Image = Nothing
     End Sub
     Private Sub Label5_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label5.MouseMove
-        Me.Label5.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/hjo.png")
+        If Me.Label5.Image Is Nothing Then Me.Label5.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/hjo.png")
     End Sub
 
     Private Sub Label5_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label5.MouseLeave
+        If Me.Label5.Image IsNot Nothing Then Me.Label5.Image.Dispose()
         Me.Label5.Image = Nothing
     End Sub
     Private Sub Label6_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label6.MouseMove
-        Me.Label6.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/ynqo.png")
+        If Me.Label6.Image Is Nothing Then Me.Label6.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/ynqo.png")
     End Sub
 
     Private Sub Label6_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.MouseLeave
+        If Me.Label6.Image IsNot Nothing Then Me.Label6.Image.Dispose()
         Me.Label6.Image = Nothing
     End Sub
     Private Sub Label7_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label7.MouseMove
-        Me.Label7.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxo.png")
+        If Me.Label7.Image Is Nothing Then Me.Label7.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxo.png")
     End Sub
 
     Private Sub Label7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseLeave
+        If Me.Label7.Image IsNot Nothing Then Me.Label7.Image.Dispose()
         Me.Label7.Image = Nothing
     End Sub
     Private Sub Label8_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label8.MouseMove
-        Me.Label8.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs1.png")
+        If Me.Label8.Image Is Nothing Then Me.Label8.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs1.png")
     End Sub
 
     Private Sub Label8_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label8.MouseLeave
+        If Me.Label8.Image IsNot Nothing Then Me.Label8.Image.Dispose()
         Me.Label8.Image = Nothing
     End Sub
     Private Sub Label9_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label9.MouseMove
-        Me.Label9.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs2.png")
+        If Me.Label9.Image Is Nothing Then Me.Label9.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxs2.png")
     End Sub
 
     Private Sub Label9_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label9.MouseLeave
+        If Me.Label9.Image IsNot Nothing Then Me.Label9.Image.Dispose()
         Me.Label9.Image = Nothing
     End Sub
     Private Sub Label10_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label10.MouseMove
-        Me.Label10.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxj.png")
+        If Me.Label10.Image Is Nothing Then Me.Label10.Image = System.Drawing.Image.FromFile(Application.StartupPath & "/image/xxj.png")
     End Sub
 
     Private Sub Label10_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label10.MouseLeave
+        If Me.Label10.Image IsNot Nothing Then Me.Label10.Image.Dispose()
         Me.Label10.Image = Nothing
     End Sub
     Private Sub Label2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseDown
@@ -185,6 +195,7 @@ Public Class xiangm
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             ' ShowDialog is modal, so the menu stays blocked until the exercise form closes.
             f.ShowDialog()
+            f.Dispose()
         Else
             MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
         End If
@@ -208,6 +219,7 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("ciylsd.ciylsd", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
@@ -215,13 +227,13 @@ Public Class xiangm
         Catch ex As Exception
             ' This Catch receives any exception from the Try: a failed level read, a missing type,
             ' a class that is not a Form, or an exception from the exercise while its dialog is
-            ' open. Unlike the add-on paths, "qidong.dll" has no StartupPath prefix, so it
-            ' resolves against the process's current directory. An exception thrown here is not
-            ' caught and leaves the handler.
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            ' open. qidong.dll is loaded from the startup folder, as the add-ons are. An exception
+            ' thrown here is not caught and leaves the handler.
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -239,6 +251,7 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("tpwz.tpwz", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
@@ -246,10 +259,11 @@ Public Class xiangm
         Catch ex As Exception
             ' This fallback is the same as in every other level-checked tile. The start-up module
             ' opens whenever anything in the Try fails.
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -265,15 +279,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("ciyld.ciyld", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -289,15 +305,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("ljnl.ljnl", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -313,15 +331,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("ssyd.ssyd", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -337,15 +357,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("ssydd.ssydd", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -361,15 +383,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("zbsy.zbsy", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 
@@ -385,15 +409,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("sfkz.sfkz", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
 
     End Sub
@@ -411,15 +437,17 @@ Public Class xiangm
                     Dim type As Type = assembly.GetType("sjyd.sjyd", False)
                     Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
                     f.ShowDialog()
+                    f.Dispose()
                 Else
                     MsgBox("未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目")
                 End If
             End If
         Catch ex As Exception
-            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom("qidong.dll")
+            Dim assembly As Reflection.Assembly = Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim type As Type = assembly.GetType("qidong.qidong", False)
             Dim f As Form = TryCast(Activator.CreateInstance(type), Form) '实例对象
             f.ShowDialog()
+            f.Dispose()
         End Try
     End Sub
 

@@ -4,7 +4,7 @@ Public Class HoverTests
     Private Const NoHover As String = "dishiqij.Label1"
 
     <Fact>
-    Public Sub EveryButtonShowsItsImageAndMovesWhilePressed()
+    Public Sub EveryButtonShowsItsImageOnceReleasesItAndMovesWhilePressed()
         Dim pages As Type() = {GetType(main), GetType(xiangm), GetType(denglu), GetType(tpgl), GetType(wdgl), GetType(diyij), GetType(dierj),
             GetType(disanj), GetType(disij), GetType(diwuj), GetType(diliuj), GetType(diqij), GetType(dibaj), GetType(dijiuj), GetType(dishij),
             GetType(dishiyij), GetType(dishierj), GetType(dishisanj), GetType(dishisij), GetType(dishiwuj), GetType(dishiliuj), GetType(dishiqij)}
@@ -15,9 +15,13 @@ Public Class HoverTests
             For Each b In buttons
                 Dim name As String = t.Name & "." & b.Name
                 Raise(b, "MouseMove")
+                Dim shown As Image = b.Image
+                Raise(b, "MouseMove")
                 Assert.True(b.Image IsNot Nothing Xor name = NoHover, name)
+                Assert.True(b.Image Is shown, name)
                 Raise(b, "MouseLeave")
                 Assert.True(b.Image Is Nothing, name)
+                If shown IsNot Nothing Then Assert.Throws(Of ArgumentException)(Function() shown.Width)
                 If Not NoPress.Contains(name) Then
                     Dim top As Integer = b.Top
                     Raise(b, "MouseDown")

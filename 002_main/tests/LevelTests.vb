@@ -18,25 +18,19 @@ Public Class LevelTests
         GetType(dishiwuj), GetType(dishiliuj)}
 
     <Fact>
-    Public Sub ModuleButtonOpensItsModuleWhenPresentElseTheDownloader()
-        Dim p As New diyij
-        Assert.Equal({"xiazaid.xiazaid"}, Dialogs(Sub() Click(p, "Label2")))
-        Assert.Equal("yinqied.dll", File.ReadAllText(Figures & "xiaz.txt"))
-        File.Copy("handbook.exe", "yinqied.dll", True)
-        Try
-            Assert.Equal({"yinqied.yinqied"}, Dialogs(Sub() Click(p, "Label2")))
-        Finally
-            File.Delete("yinqied.dll")
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub EachModuleButtonAsksForTheModuleItNames()
+    Public Sub EachModuleButtonOpensItsModuleWhenPresentElseAsksForIt()
         For Each level In Modules
             Dim p As Form = Activator.CreateInstance(level.Item1)
             For Each button In level.Item2.Split(" "c)
+                Dim name As String = button.Substring(1)
                 Assert.Equal({"xiazaid.xiazaid"}, Dialogs(Sub() Click(p, "Label" & button(0))))
-                Assert.Equal(level.Item1.Name & " " & button.Substring(1) & ".dll", level.Item1.Name & " " & File.ReadAllText(Figures & "xiaz.txt"))
+                Assert.Equal(level.Item1.Name & " " & name & ".dll", level.Item1.Name & " " & File.ReadAllText(Figures & "xiaz.txt"))
+                File.Copy(Folder & "handbook.exe", Folder & name & ".dll", True)
+                Try
+                    Assert.Equal({name & "." & name}, Dialogs(Sub() Click(p, "Label" & button(0))))
+                Finally
+                    File.Delete(Folder & name & ".dll")
+                End Try
             Next
         Next
     End Sub

@@ -22,10 +22,12 @@ Public Class ManageTests
         Dim p As Form = Page(Opened(), "Lgengx")
         Dim list As ListBox = Find(p, "ListBox1")
         Dim preview As PictureBox = Find(p, "PictureBox1")
-        File.Copy(Application.StartupPath & "/image/yqo.png", Own & "p1.png", True)
-        File.Delete("pict/p1.png")
+        File.Copy(Folder & "image/yqo.png", Own & "p1.png", True)
+        File.Copy(Folder & "image/yqo.png", Folder & "pict/p3.png", True)
+        File.Delete(Folder & "pict/p1.png")
         Assert.Equal({"导入图片成功"}, Import(p, "OpenFileDialog2", Own & "p1.png"))
-        Assert.True(File.Exists("pict/p1.png"))
+        Assert.Equal({"导入图片成功"}, Import(p, "OpenFileDialog2", Own & "p1.png"))
+        Assert.True(File.Exists(Folder & "pict/p1.png"))
         Dim at As Integer = Array.IndexOf(Items(p), "p1.png")
         Assert.Equal(" ", Items(p)(at + 1))
         list.SelectedIndex = at
@@ -34,18 +36,22 @@ Public Class ManageTests
         list.SelectedIndex = at + 1
         Assert.Same(shown, preview.BackgroundImage)
         list.SelectedIndex = at
+        Assert.Throws(Of ArgumentException)(Function() shown.Width)
         Assert.Equal({"确认要删除图片？"}, Dialogs(Sub() Click(p, "Label2")))
-        Assert.False(File.Exists("pict/p1.png"))
+        Assert.False(File.Exists(Folder & "pict/p1.png"))
+        list.SelectedIndex = Array.IndexOf(Items(p), "p3.png") + 1
+        preview.DrawToBitmap(New Bitmap(8, 8), New Rectangle(0, 0, 8, 8))
+        File.Delete(Folder & "pict/p3.png")
     End Sub
 
     <Fact>
     Public Sub PictureRefreshListsTheFolderAndDeleteNeedsASelection()
         Dim p As Form = Page(Opened(), "Lgengx")
-        File.Copy(Application.StartupPath & "/image/yqo.png", "pict/p2.png", True)
+        File.Copy(Folder & "image/yqo.png", Folder & "pict/p2.png", True)
         Click(p, "Label3")
         Assert.Contains("p2.png", Items(p))
         Assert.Equal({"请先选择图片"}, Dialogs(Sub() Click(p, "Label2")))
-        File.Delete("pict/p2.png")
+        File.Delete(Folder & "pict/p2.png")
     End Sub
 
     <Fact>

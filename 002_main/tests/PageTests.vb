@@ -62,11 +62,11 @@ Public Class ExerciseTileTests
     Public Sub FirstTileOpensItsModuleOrTellsItIsMissing()
         Dim p As Form = Page(Opened(), "Lxiangm")
         Assert.Equal({"未找到训练项目，请按照 我的训练 模式练习，会下载相应训练项目"}, Dialogs(Sub() Click(p, "Label2")))
-        File.Copy("handbook.exe", "yinqied.dll", True)
+        File.Copy(Folder & "handbook.exe", Folder & "yinqied.dll", True)
         Try
             Assert.Equal({"yinqied.yinqied"}, Dialogs(Sub() Click(p, "Label2")))
         Finally
-            File.Delete("yinqied.dll")
+            File.Delete(Folder & "yinqied.dll")
         End Try
     End Sub
 

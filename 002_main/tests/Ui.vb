@@ -6,20 +6,22 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Lays the program folder out as the start command does: the stand-in downloader and start
-''' module beside main.exe, the picture and article folders, and the folder as current directory.
+''' module beside main.exe and the picture and article folders. The program then runs from another
+''' current directory, as when it is started from a shortcut.
 ''' </summary>
 Public Class ProgramFolder
     Public Sub New()
-        Directory.SetCurrentDirectory(Application.StartupPath)
-        File.Copy("handbook.exe", "qidong.dll", True)
-        File.Copy("handbook.exe", "xiazaid.dll", True)
-        Directory.CreateDirectory("pict")
-        Directory.CreateDirectory("figures/Articles")
+        File.Copy(Folder & "handbook.exe", Folder & "qidong.dll", True)
+        File.Copy(Folder & "handbook.exe", Folder & "xiazaid.dll", True)
+        Directory.CreateDirectory(Folder & "pict")
+        Directory.CreateDirectory(Figures & "Articles")
+        Directory.SetCurrentDirectory(Path.GetTempPath())
     End Sub
 End Class
 
 Module Ui
-    Public ReadOnly Figures As String = Application.StartupPath & "/figures/"
+    Public ReadOnly Folder As String = Application.StartupPath & "/"
+    Public ReadOnly Figures As String = Folder & "figures/"
 
     ''' <summary>
     ''' Runs act while a timer answers every modal window it opens with answer. Returns what each
