@@ -12,9 +12,9 @@ dotnet build speedread.slnx -nologo -v q
 # The program writes its files in GB2312 and reads them in the system code page: run it on GB2312.
 locale -a | grep -qix zh_CN.gb2312 || localedef -i zh_CN -f GB2312 zh_CN.GB2312
 export MONO_IOMAP=all LANG=zh_CN.GB2312 PATH="$PWD/stubs/browser:$PATH"
-out=002_main/src/bin/Debug/net48
+out=main/src/bin/Debug/net48
 for f in handbook.exe qidong.dll xiazaid.dll; do cp stubs/modules/bin/Debug/net48/handbook.exe "$out/$f"; done
-mono stubs/server/bin/Debug/net48/server.exe "$(sed 's#.*:##' 002_main/src/figures/url.txt)" &
+mono stubs/server/bin/Debug/net48/server.exe "$(sed 's#.*:##' main/src/figures/url.txt)" &
 trap "kill $!" EXIT
 cd "$out"
 if [ -n "${DISPLAY:-}" ]; then mono main.exe; else xvfb-run -a mono main.exe; fi
