@@ -118,8 +118,7 @@ Public Class dibaj
     ''' Overwrites the file rather than appending, using GB2312.
     ''' </summary>
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim fi As String = str
-        Dim sw As New System.IO.StreamWriter(fi, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As New System.IO.StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         sw.Write(nr)
         sw.Close()
     End Sub

@@ -101,11 +101,9 @@ Public Class dierj
     End Function
 
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim path As String = str
-
         Dim sw As StreamWriter
         ' False means the file is replaced, not appended to. The text is written as GB2312.
-        sw = New StreamWriter(path, False, System.Text.Encoding.GetEncoding("GB2312"))
+        sw = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
 
         sw.Write(nr)
         sw.Close()

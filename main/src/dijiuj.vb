@@ -114,11 +114,8 @@ Public Class dijiuj
     ''' Replaces the file's contents with nr rather than appending.
     ''' </summary>
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim te5 As String
-        Dim WENJIAN6 As String = str
-        te5 = nr
-        Dim sw As New System.IO.StreamWriter(WENJIAN6, False, System.Text.Encoding.GetEncoding("GB2312"))
-        sw.Write(te5)
+        Dim sw As New System.IO.StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
+        sw.Write(nr)
         sw.Close()
     End Sub
 

@@ -117,10 +117,8 @@ Public Class diliuj
     End Function
 
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim Path As String
-        Path = str
         ' False overwrites the file. GB2312 is used whatever the system code page is.
-        Dim strwrite As StreamWriter = New StreamWriter(Path, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim strwrite As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         strwrite.Write(nr)
         strwrite.Close()
     End Sub

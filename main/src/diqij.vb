@@ -97,9 +97,7 @@ Public Class diqij
     ''' Replaces the whole file with nr in GB2312, whatever the system code page is.
     ''' </summary>
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim Path As String
-        Path = str
-        Dim strwrite As StreamWriter = New StreamWriter(Path, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim strwrite As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         strwrite.Write(nr)
         strwrite.Close()
     End Sub

@@ -104,10 +104,8 @@ Public Class disanj
         sr.Close()
     End Function
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim ndpath As String = str
-
         ' False means the file is replaced rather than appended to, and it is written in GB2312.
-        Dim sw As StreamWriter = New StreamWriter(ndpath, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
 
         sw.Write(nr)
 

@@ -80,9 +80,8 @@ Public Class dishierj
         reader.Close()
     End Function
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim lujing As String = str
         ' False means the file is replaced, not appended to, and it is written in GB2312.
-        Dim wr As New System.IO.StreamWriter(lujing, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim wr As New System.IO.StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         wr.Write(nr)
         wr.Close()
     End Sub

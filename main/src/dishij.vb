@@ -108,9 +108,8 @@ Public Class dishij
     End Function
 
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim strFile As String = str
         ' False overwrites the file instead of appending.
-        Dim sw As StreamWriter = New StreamWriter(strFile, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         sw.Write(nr)
         sw.Close()
 

@@ -106,8 +106,7 @@ Public Class dishisanj
         huoqu = strall
     End Function
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim filedir As String = str '要写入的文件
-        Dim filewrite As StreamWriter = New StreamWriter(filedir, False, System.Text.Encoding.GetEncoding("GB2312")) '当File存在时覆盖文件，不存在时则创建，System.Text.Encoding.GetEncoding("GB2312").GetString()这个方法解决中文乱码的问题，很常用
+        Dim filewrite As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312")) '当File存在时覆盖文件，不存在时则创建，System.Text.Encoding.GetEncoding("GB2312").GetString()这个方法解决中文乱码的问题，很常用
         filewrite.Write(nr) '将nr写入文件
         filewrite.Close()
     End Sub

@@ -101,8 +101,7 @@ Public Class dishiwuj
     ''' </summary>
     Function huoqu() As String
         Dim _path As String = Application.StartupPath & "/figures/url.txt"
-        Dim _encoding As System.Text.Encoding = System.Text.Encoding.Default
-        Dim sr As New System.IO.StreamReader(_path, _encoding)
+        Dim sr As New System.IO.StreamReader(_path, System.Text.Encoding.Default)
         huoqu = sr.ReadToEnd()
         sr.Close()
         Return huoqu
@@ -111,8 +110,7 @@ Public Class dishiwuj
     ''' Truncates the file and writes nr in GB2312.
     ''' </summary>
     Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim path As String = str
-        Dim sw As New System.IO.StreamWriter(path, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As New System.IO.StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         sw.Write(nr)
         sw.Close()
     End Sub

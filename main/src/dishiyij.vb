@@ -102,11 +102,9 @@ Public Class dishiyij
     End Function
 
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim path As String
-        path = str
         Dim fs As StreamWriter
         ' False means the file is replaced, not appended to, and it is written as GB2312.
-        fs = New StreamWriter(path, False, System.Text.Encoding.GetEncoding("GB2312"))
+        fs = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         fs.Write(nr)
         fs.Close()
     End Sub

@@ -95,9 +95,7 @@ Public Class disij
     End Function
 
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim filepath As String
-        filepath = str
-        Dim sw As StreamWriter = New StreamWriter(filepath, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         sw.Write(nr)
         sw.Close()
     End Sub

@@ -79,9 +79,7 @@ Public Class main
     ''' Replaces the whole file with nr, encoded as GB2312.
     ''' </summary>
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim FilePath As String
-        FilePath = str
-        Dim sw As New IO.StreamWriter(FilePath, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As New IO.StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         sw.Write(nr)
         sw.Close()
     End Sub
@@ -91,9 +89,7 @@ Public Class main
     ''' file throws.
     ''' </summary>
     Public Function huoqu(ByVal str As String) As String
-        Dim FilePath As String
-        FilePath = str
-        Dim str_c As New IO.StreamReader(FilePath, System.Text.Encoding.Default)
+        Dim str_c As New IO.StreamReader(str, System.Text.Encoding.Default)
         Dim str_f As String = str_c.ReadToEnd()
         str_c.Close()
         Return str_f
@@ -742,9 +738,8 @@ Public Class main
     ''' </summary>
     Function yuanhuo(ByVal str As String) As Boolean
         Try
-            Dim url As String = str
             Dim requester As System.Net.WebRequest
-            requester = System.Net.WebRequest.Create(Trim(url))
+            requester = System.Net.WebRequest.Create(Trim(str))
             Dim response As System.Net.WebResponse
             response = requester.GetResponse
             Dim sr As New System.IO.StreamReader(response.GetResponseStream, System.Text.Encoding.Default)
@@ -766,9 +761,8 @@ Public Class main
     ''' </summary>
     Function yuanhuo2(ByVal str As String) As String
         Try
-            Dim url As String = str
             Dim requester As System.Net.WebRequest
-            requester = System.Net.WebRequest.Create(Trim(url))
+            requester = System.Net.WebRequest.Create(Trim(str))
             Dim response As System.Net.WebResponse
             response = requester.GetResponse
             Dim sr As New System.IO.StreamReader(response.GetResponseStream, System.Text.Encoding.Default)

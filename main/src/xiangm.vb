@@ -171,8 +171,7 @@ Public Class xiangm
     ''' is False.
     ''' </summary>
     Public Sub xieru(ByVal str As String, ByVal nr As String)
-        Dim fileName = str
-        Dim sw As StreamWriter = New StreamWriter(fileName, False, System.Text.Encoding.GetEncoding("GB2312"))
+        Dim sw As StreamWriter = New StreamWriter(str, False, System.Text.Encoding.GetEncoding("GB2312"))
         sw.Write(nr)
         ' Closing flushes the writer's buffer. Without it, the text may never reach the file.
         sw.Close()
