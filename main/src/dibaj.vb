@@ -65,7 +65,7 @@ Public Class dibaj
     End Sub
 
     Private Sub Label1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label1.Click
-        Dim conT As New Control
+        Dim conT As Control
 
 
         ' Cancel is the default button, so pressing Enter or Escape does not upgrade. Only Cancel

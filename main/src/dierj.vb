@@ -65,7 +65,7 @@ Public Class dierj
         End If
         If yan.yans(huoqu, "shengjisd") = "true" And yan.yans("http://server.example", "shengjisd") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim s As New Control
+            Dim s As Control
             ' Screens added by this handler are named "aaa". Earlier ones are disposed before the
             ' next level's screen is added.
             For Each s In Me.Controls

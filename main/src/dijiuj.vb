@@ -78,7 +78,7 @@ Public Class dijiuj
             MsgBox("恭喜，升级成功！")
             ' Any stage screen hosted earlier under the name "aaa" is disposed before a new one is
             ' added.
-            Dim dsd As New Control
+            Dim dsd As Control
             For Each dsd In Controls
                 If dsd.Name = "aaa" Then
                     dsd.Dispose()

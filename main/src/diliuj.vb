@@ -87,7 +87,7 @@ Public Class diliuj
         ' fails. Each reply must be exactly the string "true".
         If yan.yans(huoqu(), "shengjisd") = "true" And yan.yans("http://server.example", "shengjisd") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim ctl As New Control
+            Dim ctl As Control
             ' Removes a screen embedded by an earlier upgrade, which carries the name aaa, so only
             ' one stays.
             For Each ctl In Me.Controls

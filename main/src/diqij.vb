@@ -67,7 +67,7 @@ Public Class diqij
         If MessageBox.Show("您确认要升级吗？一旦升级后，将无法退回。请确认达标后再升级。如果确定升级，点确定，否则点取消", "要升级吗？", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
         If yan.yans(huoqu(), "shengjisd") = "true" And yan.yans("http://server.example", "shengjisd") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim ctl As New Control
+            Dim ctl As Control
             For Each ctl In Me.Controls
                 If ctl.Name = "aaa" Then ctl.Dispose()
             Next

@@ -70,7 +70,7 @@ Public Class disanj
 
             ' A panel from an earlier upgrade carries the name aaa. It is disposed here so the new
             ' panel can take that name.
-            Dim ctr As New Control
+            Dim ctr As Control
             For Each ctr In Me.Controls
                 If ctr.Name = "aaa" Then
                     ctr.Dispose()

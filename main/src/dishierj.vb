@@ -48,7 +48,7 @@ Public Class dishierj
             If yan.yans(huoqu, "shengjisd") = "true" And yan.yans("http://upgrade.example", "shengjisd") = "true" Then
                 MsgBox("恭喜，升级成功！")
 
-                Dim control As New Windows.Forms.Control()
+                Dim control As Windows.Forms.Control
                 ' Embedded stage forms are named aaa. Earlier ones are disposed before a new one
                 ' is added.
                 For Each control In Me.Controls

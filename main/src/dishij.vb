@@ -71,7 +71,7 @@ Public Class dishij
         If MessageBox.Show("您确认要升级吗？一旦升级后，将无法退回。请确认达标后再升级。如果确定升级，点确定，否则点取消", "要升级吗？", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Cancel Then
         ElseIf yan.yans(huoqu(), "shengjisd") = "true" And yan.yans("http://server.example", "shengjisd") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim a As New Control()
+            Dim a As Control
             ' Removes any stage form added by an earlier upgrade, found by the name set below.
             For Each a In Me.Controls
                 If a.Name = "aaa" Then

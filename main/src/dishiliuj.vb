@@ -77,7 +77,6 @@ Public Class dishiliuj
         ' asked even when the first says no. The first address is the whole text of url.txt.
         If yan.yans(huoqu(), "shengjinl") = "true" And yan.yans("http://upgrade-server.example", "shengjinl") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim kj As New Control
 
             ' Any earlier upgraded screen named "aaa" is disposed so repeated upgrades do not
             ' stack. This name must match the one set below.

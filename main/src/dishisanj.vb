@@ -69,7 +69,6 @@ Public Class dishisanj
         ' refuses. Each reply must equal "true" exactly, case included.
         If yan.yans(huoqu(), "shengjinl") = "true" And yan.yans("http://server.example", "shengjinl") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim aaa As New Control
             ' Removes the level screen a previous upgrade embedded under the name "aaa", so that
             ' only one stays on this form.
             For Each c As Control In Controls

@@ -70,7 +70,7 @@ Public Class dishisij
         ' when the first fails.
         If yan.yans(huoqu(), "shengjinl") = "true" And yan.yans("http://server.example", "shengjinl") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim c As New Control
+            Dim c As Control
             ' Disposes any earlier screen named "aaa", so only one embedded level screen stays on
             ' this form.
             For Each c In Me.Controls

@@ -72,7 +72,7 @@ Public Class dishiwuj
         ' return "true". And evaluates both calls.
         If yan.yans(huoqu(), "shengjinl") = "true" And yan.yans("http://server.example", "shengjinl") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim c As New Control
+            Dim c As Control
             ' Removes a previously embedded screen named "aaa" so screens do not pile up on
             ' repeated upgrades.
             For Each c In Me.Controls

@@ -70,7 +70,7 @@ Public Class dishiyij
         ' asked, even when the first one refuses.
         If yan.yans(huoqu, "shengjisd") = "true" And yan.yans("http://fuwuqi.example", "shengjisd") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim ctl As New Control
+            Dim ctl As Control
             ' Any stage form added earlier under the name "aaa" is disposed first, so repeated
             ' upgrades don't stack screens.
             For Each ctl In Me.Controls

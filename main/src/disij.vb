@@ -64,7 +64,6 @@ Public Class disij
         Else
             If yan.yans(huoqu(), "shengjisd") = "true" And yan.yans("http://fuwuqi.example", "shengjisd") = "true" Then '在升级设定那里放入true，可以升级，如果太匆忙，纵然是true，那就等匆忙过了后再升级！
                 MsgBox("恭喜，升级成功！")
-                co = New Control
                 For Each co In Controls
                     If co.Name = "aaa" Then
                         co.Dispose()

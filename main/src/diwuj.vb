@@ -64,7 +64,6 @@ Public Class diwuj
         Else
             If yan.yans(huoqu(), "shengjisd") = "true" And yan.yans("http://server.example", "shengjisd") = "true" Then
                 MsgBox("恭喜，升级成功！")
-                co = New Control
                 For Each co In Controls
                     If co.Name = "aaa" Then
                         co.Dispose()

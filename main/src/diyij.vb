@@ -66,7 +66,7 @@ Public Class diyij
         End If
         If yan.yans(huoqu(), "shengjisd") = "true" And yan.yans("http://server.example", "shengjisd") = "true" Then
             MsgBox("恭喜，升级成功！")
-            Dim s As New Control
+            Dim s As Control
             For Each s In Me.Controls
                 If s.Name = "aaa" Then
                     s.Dispose()

@@ -173,7 +173,7 @@ Public Class main
         ' Removes the page currently hosted in lbeijing. Every hosted page is named "aaa", and
         ' that name is the only way it is found again, so each new page must be given the same
         ' name.
-        Dim s As New Control()
+        Dim s As Control
         For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
             If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                 s.Dispose()     '删除子控件
@@ -231,7 +231,7 @@ Public Class main
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -261,7 +261,7 @@ Public Class main
                 End If
 
 
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -297,7 +297,7 @@ Public Class main
                 End If
 
 
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -341,7 +341,7 @@ Public Class main
                     bb.Dispose()
                 End If
 
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -387,7 +387,7 @@ Public Class main
                 End If
 
 
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -431,7 +431,7 @@ Public Class main
                 End If
 
 
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -475,7 +475,7 @@ Public Class main
                 End If
 
 
-                Dim s As New Control()
+                Dim s As Control
                 For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
                     If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                         s.Dispose()     '删除子控件
@@ -484,7 +484,6 @@ Public Class main
                 If aa = 7 Then
                     Dim dyc As New diqij
                     dyc.TopLevel = False
-                    dyc.Name = "aaa"
                     dyc.Name = "aaa"
                     dyc.Left = WebBrowser2.Left
                     dyc.Top = WebBrowser2.Top
@@ -496,7 +495,6 @@ Public Class main
                 If aa = 12 Or aa = 17 Or aa = 22 Or aa = 27 Or aa = 32 Or aa = 37 Or aa = 42 Then
                     Dim dyc As New dishierj
                     dyc.TopLevel = False
-                    dyc.Name = "aaa"
                     dyc.Name = "aaa"
                     dyc.Left = WebBrowser2.Left
                     dyc.Top = WebBrowser2.Top
@@ -786,7 +784,7 @@ Public Class main
 
     Private Sub Lgengx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lgengx.Click
 
-        Dim s As New Control()
+        Dim s As Control
         For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
             If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                 s.Dispose()     '删除子控件
@@ -828,7 +826,7 @@ Public Class main
         End Try
     End Function
     Private Sub Lzhis_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Lzhis.Click
-        Dim s As New Control()
+        Dim s As Control
         For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
             If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                 s.Dispose()     '删除子控件
@@ -847,7 +845,7 @@ Public Class main
     End Sub
 
     Private Sub Llunt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Llunt.Click
-        Dim s As New Control()
+        Dim s As Control
         For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
             If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                 s.Dispose()     '删除子控件
@@ -872,7 +870,7 @@ Public Class main
     End Sub
 
     Private Sub Ldengl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ldengl.Click
-        Dim s As New Control()
+        Dim s As Control
         For Each s In lbeijing.Controls         '遍历Panel容器的所有子控件
             If s.Name = "aaa" Then          '将子控件的名称和"aaa"比较，相等就删除
                 s.Dispose()     '删除子控件
