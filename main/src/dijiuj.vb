@@ -47,22 +47,22 @@ Public Class dijiuj
 
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
         If File.Exists(Application.StartupPath & "\zbsy.dll") Then
-            Dim loa5 As System.Reflection.Assembly
-            loa5 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
-            Dim tpes5 As Type = loa5.GetType("zbsy.zbsy", False)
+            Dim asm As System.Reflection.Assembly
+            asm = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\zbsy.dll")
+            Dim t As Type = asm.GetType("zbsy.zbsy", False)
             ' The module is shown modally, so this screen waits until it closes.
-            Dim fors5 As Form = TryCast(Activator.CreateInstance(tpes5), Form)
-            fors5.ShowDialog()
-            fors5.Dispose()
+            Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
+            fm.ShowDialog()
+            fm.Dispose()
         Else
             ' The missing module's file name overwrites xiaz.txt before the downloader opens.
             xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll")
-            Dim loa2 As System.Reflection.Assembly
-            loa2 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
-            Dim tpes2 As Type = loa2.GetType("xiazaid.xiazaid", False)
-            Dim fors2 As Form = TryCast(Activator.CreateInstance(tpes2), Form)
-            fors2.ShowDialog()
-            fors2.Dispose()
+            Dim asm As System.Reflection.Assembly
+            asm = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
+            Dim t As Type = asm.GetType("xiazaid.xiazaid", False)
+            Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
+            fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 
@@ -103,11 +103,11 @@ Public Class dijiuj
     ''' Returns the whole of url.txt, including any trailing newline, as the first server address.
     ''' </summary>
     Function huoqu() As String
-        Dim WENJIANMING5 As String = Application.StartupPath & "/figures/url.txt"
+        Dim path As String = Application.StartupPath & "/figures/url.txt"
         ' Encoding.Default is the system ANSI code page, while xieru always writes GB2312.
-        Dim wenjianzh5 As New StreamReader(WENJIANMING5, System.Text.Encoding.Default)
-        Dim st As String = wenjianzh5.ReadToEnd()
-        wenjianzh5.Close()
+        Dim sr As New StreamReader(path, System.Text.Encoding.Default)
+        Dim st As String = sr.ReadToEnd()
+        sr.Close()
         Return st
     End Function
     ''' <summary>
@@ -138,20 +138,20 @@ Public Class dijiuj
 
     Private Sub Label3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label3.Click
         If File.Exists(Application.StartupPath & "\sfkz.dll") Then
-            Dim loa3 As System.Reflection.Assembly
-            loa3 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
-            Dim tpes3 As Type = loa3.GetType("sfkz.sfkz", False)
-            Dim fors3 As Form = TryCast(Activator.CreateInstance(tpes3), Form)
-            fors3.ShowDialog()
-            fors3.Dispose()
+            Dim asm As System.Reflection.Assembly
+            asm = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\sfkz.dll")
+            Dim t As Type = asm.GetType("sfkz.sfkz", False)
+            Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
+            fm.ShowDialog()
+            fm.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "sfkz.dll")
-            Dim loa2 As System.Reflection.Assembly
-            loa2 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
-            Dim tpes2 As Type = loa2.GetType("xiazaid.xiazaid", False)
-            Dim fors2 As Form = TryCast(Activator.CreateInstance(tpes2), Form)
-            fors2.ShowDialog()
-            fors2.Dispose()
+            Dim asm As System.Reflection.Assembly
+            asm = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
+            Dim t As Type = asm.GetType("xiazaid.xiazaid", False)
+            Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
+            fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 
@@ -174,20 +174,20 @@ Public Class dijiuj
 
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         If File.Exists(Application.StartupPath & "\ljnl.dll") Then
-            Dim loa4 As System.Reflection.Assembly
-            loa4 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\ljnl.dll")
-            Dim tpes4 As Type = loa4.GetType("ljnl.ljnl", False)
-            Dim fors4 As Form = TryCast(Activator.CreateInstance(tpes4), Form)
-            fors4.ShowDialog()
-            fors4.Dispose()
+            Dim asm As System.Reflection.Assembly
+            asm = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\ljnl.dll")
+            Dim t As Type = asm.GetType("ljnl.ljnl", False)
+            Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
+            fm.ShowDialog()
+            fm.Dispose()
         Else
             xieru(Application.StartupPath & "\figures\xiaz.txt", "ljnl.dll")
-            Dim loa2 As System.Reflection.Assembly
-            loa2 = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
-            Dim tpes2 As Type = loa2.GetType("xiazaid.xiazaid", False)
-            Dim fors2 As Form = TryCast(Activator.CreateInstance(tpes2), Form)
-            fors2.ShowDialog()
-            fors2.Dispose()
+            Dim asm As System.Reflection.Assembly
+            asm = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
+            Dim t As Type = asm.GetType("xiazaid.xiazaid", False)
+            Dim fm As Form = TryCast(Activator.CreateInstance(t), Form)
+            fm.ShowDialog()
+            fm.Dispose()
         End If
     End Sub
 

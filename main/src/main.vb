@@ -219,13 +219,11 @@ Public Class main
                     ' The missing module names are written to xiaz.txt, joined by "$", before the
                     ' downloader form is created.
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "yinqied.dll")
-                    Dim dyas1 As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
+                    Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     ' GetType with False returns Nothing for an unknown type. CreateInstance then
                     ' throws, which leads to the Catch.
-                    Dim cls1 As System.Type = dyas1.GetType("xiazaid.xiazaid", False)
-                    Dim dya2 As Object = System.Activator.CreateInstance(cls1)
-
-                    Dim bb As Form = dya2
+                    Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     ' ShowDialog blocks, so the lesson page is built only after the downloader
                     ' closes.
                     bb.ShowDialog()
@@ -253,9 +251,7 @@ Public Class main
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "ciylsd.dll" & "$" & "ciyld.dll")
                     Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
-                    Dim dya1 As Object = System.Activator.CreateInstance(cls)
-
-                    Dim bb As Form = dya1
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
@@ -289,9 +285,7 @@ Public Class main
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "tpwz.dll")
                     Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
-                    Dim dya1 As Object = System.Activator.CreateInstance(cls)
-
-                    Dim bb As Form = dya1
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
@@ -334,9 +328,7 @@ Public Class main
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "ljnl.dll")
                     Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
-                    Dim dya1 As Object = System.Activator.CreateInstance(cls)
-
-                    Dim bb As Form = dya1
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
@@ -379,9 +371,7 @@ Public Class main
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "ssyd.dll")
                     Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
-                    Dim dya1 As Object = System.Activator.CreateInstance(cls)
-
-                    Dim bb As Form = dya1
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
@@ -423,9 +413,7 @@ Public Class main
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "zbsy.dll" & "$" & "sfkz.dll" & "$" & "ssydd.dll")
                     Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
-                    Dim dya1 As Object = System.Activator.CreateInstance(cls)
-
-                    Dim bb As Form = dya1
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
@@ -467,9 +455,7 @@ Public Class main
                     xieru(Application.StartupPath & "\figures\xiaz.txt", "sjyd.dll" & "$" & "ydjc.dll")
                     Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\xiazaid.dll")
                     Dim cls As System.Type = dyas.GetType("xiazaid.xiazaid", False)
-                    Dim dya1 As Object = System.Activator.CreateInstance(cls)
-
-                    Dim bb As Form = dya1
+                    Dim bb As Form = System.Activator.CreateInstance(cls)
                     bb.ShowDialog()
                     bb.Dispose()
                 End If
@@ -509,8 +495,7 @@ Public Class main
             ' xiazaid.dll or to create a page.
             Dim dyas As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(Application.StartupPath & "\qidong.dll")
             Dim cls As System.Type = dyas.GetType("qidong.qidong", False)
-            Dim dya1 As Object = System.Activator.CreateInstance(cls)
-            Dim bb As Form = dya1
+            Dim bb As Form = System.Activator.CreateInstance(cls)
             bb.ShowDialog()
             bb.Dispose()
         End Try
