@@ -29,20 +29,20 @@ Public Class daowen
 
     Sub zuo()
         '获取路径
-        Dim daowena As String = Application.StartupPath & "/figures/filen.txt"
-        Dim sr As StreamReader = New StreamReader(daowena, System.Text.Encoding.Default)
-        Dim daowenb As String = sr.ReadToEnd
+        Dim filenPath As String = Application.StartupPath & "/figures/filen.txt"
+        Dim sr As StreamReader = New StreamReader(filenPath, System.Text.Encoding.Default)
+        Dim sourcePath As String = sr.ReadToEnd
         sr.Close()
-        Dim daowena1() As String
-        Dim daowenc As String
+        Dim parts() As String
+        Dim fileName As String
         ' filen.txt holds the full path of the picked file, and the part after the last "\" or "/"
         ' names the output; "C:\docs\a.txt" gives "a.txt".
-        daowena1 = daowenb.Split("\"c, "/"c)
-        daowenc = daowena1(daowena1.Length - 1)
-        Dim ned As String = Application.StartupPath & "/figures\Articles/" & daowenc
+        parts = sourcePath.Split("\"c, "/"c)
+        fileName = parts(parts.Length - 1)
+        Dim articlePath As String = Application.StartupPath & "/figures\Articles/" & fileName
 
         '读取TXT文档
-        Dim file As StreamReader = New StreamReader(daowenb, System.Text.Encoding.Default)
+        Dim file As StreamReader = New StreamReader(sourcePath, System.Text.Encoding.Default)
         Dim sret As String
         sret = file.ReadToEnd
         file.Close()
@@ -56,10 +56,10 @@ Public Class daowen
 
         'ProgressBar进度条
         ProgressBar1.Maximum = sret.Length + 10
-        For Each daowenv As String In ret
-            de = de & (WrapText(daowenv, 48) & vbNewLine)
+        For Each line As String In ret
+            de = de & (WrapText(line, 48) & vbNewLine)
         Next
-        Dim b As New StreamWriter(ned, False, Encoding.GetEncoding("GB2312"))
+        Dim b As New StreamWriter(articlePath, False, Encoding.GetEncoding("GB2312"))
         b.Write(de)
         b.Close()
         ProgressBar1.Value = ProgressBar1.Maximum

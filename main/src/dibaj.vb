@@ -107,12 +107,12 @@ Public Class dibaj
     ''' address. A trailing line break stays in the string.
     ''' </summary>
     Function huoqu() As String
-        Dim Pid As String  '声明一个字符串
+        Dim url As String
         Dim s As String = Application.StartupPath & "/figures/url.txt"
         Dim sr As New System.IO.StreamReader(s, System.Text.Encoding.Default)
-        Pid = sr.ReadToEnd()
+        url = sr.ReadToEnd()
         sr.Close()
-        Return Pid
+        Return url
     End Function
     ''' <summary>
     ''' Overwrites the file rather than appending, using GB2312.

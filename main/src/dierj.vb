@@ -73,16 +73,16 @@ Public Class dierj
                     s.Dispose()
                 End If
             Next
-            Dim fuxscy As New disanj
+            Dim disanj As New disanj
             ' A Form must stop being top-level before it can be added to another control's
             ' Controls.
-            fuxscy.TopLevel = False
-            fuxscy.Name = "aaa"
-            fuxscy.Left = 0
-            fuxscy.Top = 0
-            Me.Controls.Add(fuxscy)
-            fuxscy.Show()
-            fuxscy.BringToFront()
+            disanj.TopLevel = False
+            disanj.Name = "aaa"
+            disanj.Left = 0
+            disanj.Top = 0
+            Me.Controls.Add(disanj)
+            disanj.Show()
+            disanj.BringToFront()
         Else
             MsgBox("至少有一个服务器没有升级成功，请联系辅导员同步！")
         End If

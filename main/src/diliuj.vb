@@ -111,9 +111,9 @@ Public Class diliuj
     End Sub
     Function huoqu() As String
         Dim path1 As String = Application.StartupPath + "/figures/url.txt"
-        Dim str As New StreamReader(path1, System.Text.Encoding.Default)
-        huoqu = str.ReadToEnd
-        str.Close()
+        Dim sr As New StreamReader(path1, System.Text.Encoding.Default)
+        huoqu = sr.ReadToEnd
+        sr.Close()
     End Function
 
     Sub xieru(ByVal str As String, ByVal nr As String)

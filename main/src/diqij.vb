@@ -88,9 +88,9 @@ Public Class diqij
 
     Function huoqu() As String
         Dim path1 As String = Application.StartupPath + "/figures/url.txt"
-        Dim str As New StreamReader(path1, System.Text.Encoding.Default)
-        huoqu = str.ReadToEnd
-        str.Close()
+        Dim sr As New StreamReader(path1, System.Text.Encoding.Default)
+        huoqu = sr.ReadToEnd
+        sr.Close()
     End Function
 
     ''' <summary>

@@ -98,13 +98,13 @@ Public Class dishij
     ''' missing file throws.
     ''' </summary>
     Function huoqu() As String
-        Dim t_as As String
+        Dim url As String
         Dim p As String = Application.StartupPath & "/figures/url.txt"
         ' Encoding.Default is the system ANSI code page.
-        Dim str As StreamReader = New StreamReader(p, System.Text.Encoding.Default)
-        t_as = str.ReadToEnd()
-        str.Close()
-        huoqu = t_as
+        Dim sr As StreamReader = New StreamReader(p, System.Text.Encoding.Default)
+        url = sr.ReadToEnd()
+        sr.Close()
+        huoqu = url
     End Function
 
     Sub xieru(ByVal str As String, ByVal nr As String)

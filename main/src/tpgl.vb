@@ -149,7 +149,7 @@ Public Class tpgl
 
     End Sub
 
-    Private Sub wdgl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub tpgl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ListBox1.Items.Clear()
         Dim strPath As String
         Dim strFileName As String

@@ -105,8 +105,8 @@ Public Class wdgl
             m_oStream.Write(Trim(m_fileName))
             m_oStream.Close()
             '------------打开朗读窗体------------------'
-            Dim f3 As New daowen
-            f3.Show()
+            Dim daowen As New daowen
+            daowen.Show()
         End If
     End Sub
 
