@@ -32,63 +32,33 @@ namespace sydevel
         }
         public int duxmli(string xmlwj, string sjiedian, string jiedian)
         {
-            int duxx = default(int);
-            XmlDocument value = new XmlDocument();
-            value.Load(Application.StartupPath + "/figures/" + xmlwj);
-            XmlNodeList childNodes = value.SelectSingleNode(sjiedian).ChildNodes;
-            IEnumerator enumerator = null;
-            try
+            int duxx = 0;
+            XmlDocument document = new XmlDocument();
+            document.Load(Application.StartupPath + "/figures/" + xmlwj);
+            foreach (XmlElement xmlElement in document.SelectSingleNode(sjiedian).ChildNodes)
             {
-                enumerator = childNodes.GetEnumerator();
-                while (enumerator.MoveNext())
+                if (xmlElement.Name == jiedian)
                 {
-                    XmlNode xmlNode = (XmlNode)enumerator.Current;
-                    XmlElement xmlElement = (XmlElement)xmlNode;
-                    if (Operators.CompareString(xmlElement.Name, jiedian, false) == 0)
-                    {
-                        duxx = Conversions.ToInteger(xmlElement.InnerText);
-                        break;
-                    }
-                }
-            }
-            finally
-            {
-                IDisposable disposable = enumerator as IDisposable;
-                if (disposable != null)
-                {
-                    disposable.Dispose();
+                    duxx = Conversions.ToInteger(xmlElement.InnerText);
+                    break;
                 }
             }
             return duxx;
         }
         public void xiexmli(string xmlwj, string sjiedian, string jiedian, int i)
         {
-            XmlDocument value = new XmlDocument();
-            value.Load(Application.StartupPath + "/figures/" + xmlwj);
+            XmlDocument document = new XmlDocument();
+            document.Load(Application.StartupPath + "/figures/" + xmlwj);
 
-            IEnumerator enumerator = value.SelectSingleNode(sjiedian).ChildNodes.GetEnumerator();
-            try
+            foreach (XmlElement xmlElement in document.SelectSingleNode(sjiedian).ChildNodes)
             {
-                while (enumerator.MoveNext())
+                if (xmlElement.Name == jiedian)
                 {
-                    XmlNode xmlNode = (XmlNode)enumerator.Current;
-                    XmlElement xmlElement = (XmlElement)xmlNode;
-                    if (Operators.CompareString(xmlElement.Name, jiedian, false) == 0)
-                    {
-                        xmlElement.InnerText = Conversions.ToString(i);
-                        break;
-                    }
+                    xmlElement.InnerText = Conversions.ToString(i);
+                    break;
                 }
             }
-            finally
-            {
-                IDisposable disposable = enumerator as IDisposable;
-                if (disposable != null)
-                {
-                    disposable.Dispose();
-                }
-            }
-            value.Save(Application.StartupPath + "/figures/" + xmlwj);
+            document.Save(Application.StartupPath + "/figures/" + xmlwj);
 
         }
         public void huoxinxi() {
