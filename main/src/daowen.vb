@@ -52,7 +52,7 @@ Public Class daowen
 
 
         Dim ret() As String
-        ret = sret.Split(Chr(13))
+        ret = sret.Split(ControlChars.Cr)
 
         'ProgressBar进度条
         ProgressBar1.Maximum = sret.Length + 10
@@ -102,9 +102,9 @@ Public Class daowen
 
     Function TrimBlank(ByVal sTxt As String) As String
         '空行清除
-        Do While InStr(sTxt, Chr(13) & Chr(10) & Chr(13) & Chr(10)) <> 0
+        Do While InStr(sTxt, vbCrLf & vbCrLf) <> 0
             ' One pass turns three CRLFs into two, so the loop repeats until none are left.
-            sTxt = Replace(sTxt, Chr(13) & Chr(10) & Chr(13) & Chr(10), Chr(13) & Chr(10))
+            sTxt = Replace(sTxt, vbCrLf & vbCrLf, vbCrLf)
         Loop
         Return sTxt
     End Function
