@@ -89,10 +89,10 @@ Public Class main
     ''' file throws.
     ''' </summary>
     Public Function huoqu(ByVal str As String) As String
-        Dim str_c As New IO.StreamReader(str, System.Text.Encoding.Default)
-        Dim str_f As String = str_c.ReadToEnd()
-        str_c.Close()
-        Return str_f
+        Dim sr As New IO.StreamReader(str, System.Text.Encoding.Default)
+        Dim content As String = sr.ReadToEnd()
+        sr.Close()
+        Return content
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
